@@ -39,6 +39,15 @@ Module publicdic
     Public DefType As Integer
 
     Public OpenState As Integer
+
+    ' What an SMS row records in ecomp: the values the literal branches beside these uses store.
+    Public Enum TransType
+        e0_NA = 0
+        eCharge = 1
+        eTransfare = 2
+        eChargeRP = 11
+    End Enum
+    Public Const vbKeyReturn As Integer = 13
     Public DefTypeMony As Double
     Public CheckModemss As Boolean
 
