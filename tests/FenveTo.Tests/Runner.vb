@@ -1,0 +1,111 @@
+' The test runner: runs each public Sub of the classes named *Tests on this UI thread, each on a
+' fresh copy of the shipped data file, and ends with the line "N passed, N failed".
+' "--child Class.Sub" runs one test in a process of its own, for the jobs that end in End.
+Imports System.Reflection
+
+Public Module Runner
+    Public ReadOnly Dir As String = AppDomain.CurrentDomain.BaseDirectory
+    Public ReadOnly DbFile As String = Path.Combine(Dir, "data", "mainshahn.tornetra")
+
+    <STAThread>
+    Public Sub Main(ByVal args() As String)
+        Dim watcher As New Timer With {.Interval = 150}
+        AddHandler watcher.Tick, AddressOf Dialogs.Answer
+        watcher.Start()
+        If args.Length = 2 AndAlso args(0) = "--child" Then
+            Environment.Exit(If(RunOne(FindTests(args(1)).First), 0, 1))
+        End If
+        Dim passed, failed As Integer
+        For Each test In FindTests(If(args.Length > 0, args(0), ""))
+            If RunOne(test) Then passed += 1 Else failed += 1
+        Next
+        Console.WriteLine(passed & " passed, " & failed & " failed")
+        Environment.Exit(If(failed = 0, 0, 1))
+    End Sub
+
+    Private Function FindTests(ByVal filter As String) As List(Of MethodInfo)
+        Return (From t In Assembly.GetExecutingAssembly.GetTypes
+                Where t.Name.EndsWith("Tests") AndAlso t.IsClass
+                From m In t.GetMethods(BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
+                Where m.GetParameters.Length = 0 AndAlso (t.Name & "." & m.Name).Contains(filter)
+                Order By t.Name, m.MetadataToken
+                Select m).ToList
+    End Function
+
+    Private Function RunOne(ByVal test As MethodInfo) As Boolean
+        Dim name As String = test.DeclaringType.Name & "." & test.Name
+        Try
+            Directory.CreateDirectory(Path.GetDirectoryName(DbFile))
+            File.Copy(Path.Combine(Dir, "shipped", "mainshahn.tornetra"), DbFile, True)
+            Dialogs.Reset()
+            test.Invoke(Activator.CreateInstance(test.DeclaringType), Nothing)
+            Console.WriteLine("PASS " & name)
+            Return True
+        Catch ex As Exception
+            Dim inner As Exception = If(ex.InnerException, ex)
+            Console.WriteLine("FAIL " & name & ": " & inner.Message & vbLf & inner.StackTrace)
+            Return False
+        Finally
+            CloseAll()
+            StopModems()
+        End Try
+    End Function
+
+    ' Disposes every form the test opened and forgets the default instances. Their closing and
+    ' disposed handlers are taken off first: frmMain's and frmSetup's run End.
+    Private Sub CloseAll()
+        Dim forms As Object = GetType(FenveTo.CData).Assembly.GetType("FenveTo.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+        For Each f As FieldInfo In forms.GetType.GetFields(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
+            Dim form As Form = TryCast(f.GetValue(forms), Form)
+            If form IsNot Nothing Then
+                Dim events As ComponentModel.EventHandlerList = GetType(ComponentModel.Component).GetProperty("Events", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form)
+                For Each key As String In {"ClosedEvent", "ClosingEvent", "FormClosingEvent", "FormClosedEvent", "EventDisposed"}
+                    Dim k As Object = If(GetType(Form).GetField(key, BindingFlags.Static Or BindingFlags.NonPublic), GetType(ComponentModel.Component).GetField(key, BindingFlags.Static Or BindingFlags.NonPublic)).GetValue(Nothing)
+                    If events(k) IsNot Nothing Then events.RemoveHandler(k, events(k))
+                Next
+                form.Dispose()
+                f.SetValue(forms, Nothing)
+            End If
+        Next
+        Pump(100)
+    End Sub
+
+    ' The program's default form instances, as its own code uses them.
+    Friend Function Forms() As Global.FenveTo.My.MyProject.MyForms
+        Return Global.FenveTo.My.MyProject.Forms
+    End Function
+
+    ' Logs in through LoginForm1 as a user would; frmDemo, shown in the trial, is closed.
+    Public Sub LogIn(Optional ByVal user As String = "admin", Optional ByVal password As String = "1234")
+        Handlers("frmDemo") = Sub(f) f.Close()
+        Dim login = Forms.LoginForm1
+        login.Show()
+        Pump(200)
+        login.LstNames.Text = user
+        login.PasswordTextBox.Text = password
+        login.OK.PerformClick()
+        Pump(500)
+    End Sub
+
+    ' Lets the forms run for a while: their paint, timers and modal dialogs.
+    Public Sub Pump(ByVal ms As Integer)
+        Dim until As Date = Now.AddMilliseconds(ms)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop While Now < until
+    End Sub
+
+    Public Sub Check(ByVal condition As Boolean, ByVal what As String)
+        If Not condition Then Throw New Exception("expected: " & what)
+    End Sub
+
+    ' Reads the test's copy of the data file.
+    Public Function Query(ByVal sql As String) As DataTable
+        Return New CData(DbFile).QueryDatabase(sql)
+    End Function
+
+    Public Sub Exec(ByVal sql As String, ByVal ParamArray values() As Object)
+        Call New CData(DbFile).DatabaseCommand(sql, values)
+    End Sub
+End Module
