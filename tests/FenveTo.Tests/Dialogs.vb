@@ -1,5 +1,6 @@
 ' Answers the modal dialogs a test meets: message boxes get the next queued reply (Yes when none
-' is queued) and their text is kept; another modal form goes to the handler queued for its name.
+' is queued) and their text is kept; another modal form goes to the handler queued for its name,
+' run after this tick so that the dialogs it opens are answered too.
 Imports System.Reflection
 
 Public Module Dialogs
@@ -23,7 +24,7 @@ Public Module Dialogs
             ElseIf Handlers.ContainsKey(f.Name) Then
                 Dim handler As Action(Of Form) = Handlers(f.Name)
                 Handlers.Remove(f.Name)
-                handler(f)
+                f.BeginInvoke(handler, f)
             End If
         Next
     End Sub

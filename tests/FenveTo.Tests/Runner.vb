@@ -13,7 +13,7 @@ Public Module Runner
         AddHandler watcher.Tick, AddressOf Dialogs.Answer
         watcher.Start()
         If args.Length = 2 AndAlso args(0) = "--child" Then
-            Environment.Exit(If(RunOne(FindTests(args(1)).First), 0, 1))
+            Environment.Exit(If(RunOne(FindTests(args(1), BindingFlags.NonPublic).First), 0, 1))
         End If
         Dim passed, failed As Integer
         For Each test In FindTests(If(args.Length > 0, args(0), ""))
@@ -23,10 +23,11 @@ Public Module Runner
         Environment.Exit(If(failed = 0, 0, 1))
     End Sub
 
-    Private Function FindTests(ByVal filter As String) As List(Of MethodInfo)
+    ' A test that only a child process runs is a Friend Sub.
+    Private Function FindTests(ByVal filter As String, Optional ByVal access As BindingFlags = BindingFlags.Public) As List(Of MethodInfo)
         Return (From t In Assembly.GetExecutingAssembly.GetTypes
                 Where t.Name.EndsWith("Tests") AndAlso t.IsClass
-                From m In t.GetMethods(BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
+                From m In t.GetMethods(access Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
                 Where m.GetParameters.Length = 0 AndAlso (t.Name & "." & m.Name).Contains(filter)
                 Order By t.Name, m.MetadataToken
                 Select m).ToList
@@ -69,6 +70,14 @@ Public Module Runner
         Next
         Pump(100)
     End Sub
+
+    ' Runs one Friend test in a process of its own and gives back what it printed.
+    Public Function RunChild(ByVal test As String) As String
+        Dim p As Process = Process.Start(New ProcessStartInfo("mono", "--debug FenveTo.Tests.exe --child " & test) With {.UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = Dir})
+        Dim output As String = p.StandardOutput.ReadToEnd
+        Check(p.WaitForExit(120000), test & " ends")
+        Return output
+    End Function
 
     ' The program's default form instances, as its own code uses them.
     Friend Function Forms() As Global.FenveTo.My.MyProject.MyForms
