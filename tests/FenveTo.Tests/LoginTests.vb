@@ -32,9 +32,7 @@ Public Class LoginTests
     End Sub
 
     Friend Sub LogInOnSpentTrial()
-        For eid As Integer = 2 To 4
-            Exec("update epasst set epass = ? where eid = ?", Encode7Bit("1234"), eid)
-        Next
+        SetCarrierPasswords()
         Exec("update epasst set epass = ? where eid = 7", Encode7Bit("  60  "))
         Handlers("frmSetup") = Sub(f) f.Close()
         Console.WriteLine("logging in")

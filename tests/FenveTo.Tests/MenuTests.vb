@@ -2,9 +2,7 @@
 Public Class MenuTests
 
     Public Sub EveryScreenOpens()
-        For eid As Integer = 2 To 4
-            Exec("update epasst set epass = ? where eid = ?", Encode7Bit("1234"), eid)
-        Next
+        SetCarrierPasswords()
         LogIn()
         Dim menu = Forms.frmMain
         Dim screens As New Dictionary(Of Button, String) From {{menu.btnMain02, "frmAddChargeIN"}, {menu.Button1, "frmAddchargeInTotal"},

@@ -13,9 +13,7 @@ Public Module Modems
         Dim p As Process = Process.Start(New ProcessStartInfo("bash", """" & script & """ """ & Dir & """") With {.UseShellExecute = False})
         p.WaitForExit()
         Check(p.ExitCode = 0, "the modem stand-ins start")
-        Exec("update epasst set epass = ? where eid = 2", Encode7Bit("1234"))
-        Exec("update epasst set epass = ? where eid = 3", Encode7Bit("5678"))
-        Exec("update epasst set epass = ? where eid = 4", Encode7Bit("4321"))
+        SetCarrierPasswords()
     End Sub
 
     Public Sub StopModems()

@@ -96,6 +96,14 @@ Public Module Runner
         Pump(500)
     End Sub
 
+    ' The carrier passwords of epasst eid 2..4, as frmSetup stores them; by default the modem
+    ' stand-ins' PINs.
+    Public Sub SetCarrierPasswords(Optional ByVal m As String = "1234", Optional ByVal v As String = "5678", Optional ByVal e As String = "4321")
+        Exec("update epasst set epass = ? where eid = 2", Encode7Bit(m))
+        Exec("update epasst set epass = ? where eid = 3", Encode7Bit(v))
+        Exec("update epasst set epass = ? where eid = 4", Encode7Bit(e))
+    End Sub
+
     ' Lets the forms run for a while: their paint, timers and modal dialogs.
     Public Sub Pump(ByVal ms As Integer)
         Dim until As Date = Now.AddMilliseconds(ms)

@@ -2,9 +2,7 @@
 Public Class ShiftTests
 
     Public Sub CloseShiftMovesItOn()
-        For eid As Integer = 2 To 4
-            Exec("update epasst set epass = ? where eid = ?", Encode7Bit("1234"), eid)
-        Next
+        SetCarrierPasswords()
         LogIn()
         Check(Forms.frmMain.lblSheft.Text = "1", "shift 1 at start")
         Handlers("frmSheftClose") = Sub(f)
