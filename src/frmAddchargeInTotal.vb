@@ -364,10 +364,10 @@ Public Class frmAddchargeInTotal
             frmCharge.btnReadNums_Click(sender, e)
         End If
         If frmChargeE.IsHandleCreated Then
-            frmCharge.btnReadNums_Click(sender, e)
+            frmChargeE.btnReadNums_Click(sender, e)
         End If
         If frmChargeS.IsHandleCreated Then
-            frmCharge.btnReadNums_Click(sender, e)
+            frmChargeS.btnReadNums_Click(sender, e)
         End If
     End Sub
 
