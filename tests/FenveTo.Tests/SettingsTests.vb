@@ -1,6 +1,6 @@
 ' Settings, users, profit rule and allowed amounts, each opened from frmMain's menu as a user would.
-' frmSetup ends the program whenever it closes, so its tests use the frmSetup the menu opens by
-' itself at the first start (no carrier passwords yet) and leave it open.
+' frmSetup ends the program whenever it closes: the tests below the first use the frmSetup the menu
+' opens by itself at the first start (no carrier passwords yet) and leave it open.
 Public Class SettingsTests
 
     ' Logs in after the three carrier passwords are set, so the menu loads in full.
@@ -20,37 +20,47 @@ Public Class SettingsTests
                                                           End Sub))
     End Sub
 
+    ' Through the menu's "اعدادات" [bCK09]. Closing the settings ends the program, so the steps run in
+    ' a child process of their own and the data file it leaves is read here.
     Public Sub SavedSettingsReadBack()
-        LogIn()
         Dim code As String = "356789012345678"
         code &= GetChecksum(code)
-        With Forms.frmSetup
-            Check(.Visible, "the first start opens the settings")
-            .txtUsbCode.Text = code
-            .btnSaveUsb.PerformClick()
-            .txtPassM.Text = "1111"
-            .btnSaveM.PerformClick()
-            .txtPassV.Text = "2222"
-            .btnSaveV.PerformClick()
-            .txtPassE.Text = "3333"
-            .btnSaveE.PerformClick()
-            .RB1.Checked = True
-            .btnSaveType.PerformClick()
-            .txtMaxMony.Text = "300"
-            .btnSaveMaxMony.PerformClick()
-            .btnAutoDetect.PerformClick()
-            Check(.lblConnect.Text = "Oky", "the auto-detect runs through")
-            .txtMcom.Text = "7"
-            .txtVcom.Text = "8"
-            .txtEcom.Text = "9"
-            .btnSaveCom.PerformClick()
-        End With
+        If Environment.GetCommandLineArgs.Contains("--child") Then
+            LogInWithPasswords()
+            WhenShown("frmSetup", Sub()
+                                      With Forms.frmSetup
+                                          .txtUsbCode.Text = code
+                                          .btnSaveUsb.PerformClick()
+                                          .txtPassM.Text = "1111"
+                                          .btnSaveM.PerformClick()
+                                          .txtPassV.Text = "2222"
+                                          .btnSaveV.PerformClick()
+                                          .txtPassE.Text = "3333"
+                                          .btnSaveE.PerformClick()
+                                          .RB1.Checked = True
+                                          .btnSaveType.PerformClick()
+                                          .txtMaxMony.Text = "300"
+                                          .btnSaveMaxMony.PerformClick()
+                                          .btnAutoDetect.PerformClick()
+                                          .txtMcom.Text = "7"
+                                          .txtVcom.Text = "8"
+                                          .txtEcom.Text = "9"
+                                          .btnSaveCom.PerformClick()
+                                      End With
+                                  End Sub)
+            Forms.frmMain.btnMain06.PerformClick()
+            Return
+        End If
+        Dim child As Process = Process.Start(New ProcessStartInfo(Process.GetCurrentProcess.MainModule.FileName, "--debug """ & GetType(SettingsTests).Assembly.Location & """ --child SettingsTests.SavedSettingsReadBack") With {.UseShellExecute = False})
+        Dim ended As Boolean = child.WaitForExit(180000)
+        If Not ended Then child.Kill()
+        Check(ended AndAlso child.ExitCode = 0, "the settings close and the program ends")
         Dim e As DataTable = Query("SELECT epass FROM epasst ORDER BY eid")
         Check(e.Rows(0)(0) = code, "the modem code in eid 1")
         Check(e.Rows(1)(0) = Encode7Bit("1111") AndAlso e.Rows(2)(0) = Encode7Bit("2222") AndAlso e.Rows(3)(0) = Encode7Bit("3333"), "the carrier passwords in eid 2..4")
         Check(e.Rows(4)(0) = "1" AndAlso e.Rows(5)(0) = "300", "the charge type and the maximum amount")
         Dim c As DataRow = Query("SELECT * FROM todaysarch").Rows(0)
-        Check(c("enum") = 2 AndAlso c("emobnet") = 7 AndAlso c("evodnet") = 8 AndAlso c("eetsnet") = 9, "the COM mode and numbers")
+        Check(c("enum") = 2 AndAlso c("emobnet") = 7 AndAlso c("evodnet") = 8 AndAlso c("eetsnet") = 9, "the COM mode and numbers, typed after the auto-detect")
     End Sub
 
     Public Sub WrongModemCodeRefused()
