@@ -4,11 +4,11 @@
 Public Class SettingsTests
 
     ' Logs in after the three carrier passwords are set, so the menu loads in full.
-    Friend Shared Sub LogInWithPasswords(Optional ByVal user As String = "admin", Optional ByVal password As String = "1234")
+    Friend Shared Sub LogInWithPasswords()
         For eid As Integer = 2 To 4
             Exec("update epasst set epass = ? where eid = ?", Encode7Bit("1234"), eid)
         Next
-        LogIn(user, password)
+        LogIn()
     End Sub
 
     ' Runs the steps in the modal form when it shows (off the dialog timer, so the message boxes
