@@ -13,7 +13,7 @@ Public Module Runner
         AddHandler watcher.Tick, AddressOf Dialogs.Answer
         watcher.Start()
         If args.Length = 2 AndAlso args(0) = "--child" Then
-            Environment.Exit(If(RunOne(FindTests(args(1), BindingFlags.NonPublic).First), 0, 1))
+            Environment.Exit(If(RunOne(FindTests(args(1), BindingFlags.Public Or BindingFlags.NonPublic).First), 0, 1))
         End If
         Dim passed, failed As Integer
         For Each test In FindTests(If(args.Length > 0, args(0), ""))

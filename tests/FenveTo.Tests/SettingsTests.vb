@@ -5,9 +5,7 @@ Public Class SettingsTests
 
     ' Logs in after the three carrier passwords are set, so the menu loads in full.
     Friend Shared Sub LogInWithPasswords()
-        For eid As Integer = 2 To 4
-            Exec("update epasst set epass = ? where eid = ?", Encode7Bit("1234"), eid)
-        Next
+        SetCarrierPasswords()
         LogIn()
     End Sub
 
