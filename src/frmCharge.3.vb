@@ -41,7 +41,6 @@ Partial Public Class frmCharge
         cmd1 = "AT+CUSD=1,""" & Mobinilpin & """,15"
         SPM.WriteLine(cmd1 & vbCr)
         Threading.Thread.Sleep(1000)
-        msgInd = SPM.ReadExisting()
 
         Application.DoEvents()
 

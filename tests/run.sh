@@ -8,5 +8,6 @@ dotnet build -nologo -v q src/FenveTo.vbproj
 dotnet build -nologo -v q stubs/Modem/Modem.vbproj
 dotnet build -nologo -v q tests/FenveTo.Tests/FenveTo.Tests.vbproj
 export HOME=$(mktemp -d)
+mkdir -p "$HOME/.mono" && sed -n '/^<configuration>/,/^<\/configuration>/p' stubs/Modem/run.sh > "$HOME/.mono/config"
 cd tests/FenveTo.Tests/bin/Debug/net48
 MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug FenveTo.Tests.exe "$@"

@@ -25,7 +25,9 @@ here=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 exe=${MODEM_EXE:-$here/bin/Debug/net48/Modem.exe}
 [ -f "$exe" ] || { echo "run.sh: $exe not found; run: dotnet build stubs/Modem/Modem.vbproj" >&2; exit 1; }
 
-# SerialPort.Open on a pty needs MonoPosixHelper's set_signal sent to libc's abs (shared/GUIDE.md).
+# SerialPort.Open on a pty needs MonoPosixHelper's set_signal sent to libc's abs (shared/GUIDE.md);
+# poll_serial sent there too makes ReadExisting on an empty port return "" at once, as on Windows,
+# instead of waiting for the next byte. Mono reads this file when it starts (tests/run.sh copies it).
 cfg=$HOME/.mono/config
 if [ ! -f "$cfg" ]; then
   mkdir -p "$HOME/.mono"
@@ -33,12 +35,13 @@ if [ ! -f "$cfg" ]; then
 <configuration>
 	<dllmap dll="MonoPosixHelper">
 		<dllentry dll="libc.so.6" name="set_signal" target="abs"/>
+		<dllentry dll="libc.so.6" name="poll_serial" target="abs"/>
 	</dllmap>
 	<dllmap dll="MonoPosixHelper" target="$mono_libdir/libMonoPosixHelper.so" os="!windows" />
 </configuration>
 EOF
-elif ! grep -q 'name="set_signal"' "$cfg"; then
-  echo "run.sh: warning: $cfg exists without the set_signal dllmap; SerialPort.Open on a pty will fail" >&2
+elif ! grep -q 'name="poll_serial"' "$cfg"; then
+  echo "run.sh: warning: $cfg exists without the set_signal/poll_serial dllmap; SerialPort on a pty will fail or hang" >&2
 fi
 
 : > "$dir/modems.pid"
