@@ -101,6 +101,19 @@ Public Class ChargeTests
         Check(f.lblBalanceV.Text = "930" AndAlso f.lblBalanceE.Text = "690" AndAlso f.lblBalanceM.Text = "470", "lower balances: " & f.lblBalanceM.Text & "/" & f.lblBalanceV.Text & "/" & f.lblBalanceE.Text)
     End Sub
 
+    ' A wrong Mobinil PIN: the network's refusal is kept in FaultDone and the run stops.
+    Public Sub WrongPinEndsInFaultDone()
+        Queue("okconfnums", "01001111111", 10, 1, 1, 101)
+        Queue("okconfnums", "01001111112", 20, 1, 1, 102)
+        StartModems()
+        Exec("update epasst set epass = ? where eid = 2", Encode7Bit("9999"))
+        LogIn()
+        Forms.frmMain.btnMain01.PerformClick()
+        Forms.frmCharge.btnOKCharge.PerformClick()
+        Dim fault As DataTable = Query("select * from FaultDone")
+        Check(fault.Rows.Count = 1 AndAlso CStr(fault.Rows(0)("rsms")).Contains("PIN is not correct") AndAlso Count("okconfnums", "01001111112") = 1, "FaultDone with the reply, the next row left queued")
+    End Sub
+
     Public Sub FailedListRetryAndArchive()
         Queue("okconfnums", "01201111117", 2000, 2, 1, 107)
         Queue("okconfnums", "01201111118", 3000, 2, 2, 108)
@@ -125,6 +138,10 @@ Public Class ChargeTests
         Check(Query("select * from incomesms where telnum = '01009876544' and emony = 35 and ecomp = 2").Rows.Count = 1, "Vodafone sale in incomesms")
         Check(Query("select * from ImpSms where telnum = '01009876545' and emony = 100 and ecomp = 3").Rows.Count = 1, "Etisalat purchase in ImpSms")
         Check(f.lblBalanceM.Text = "475" AndAlso f.lblBalanceV.Text = "965", "balances from the SMS: " & f.lblBalanceM.Text & "/" & f.lblBalanceV.Text)
+        DropSms("V", "Vodafone", "تم تحويل قيمة 45 جنيه الى رقم 01009876546 رصيدك الآن 920 جنيه")
+        f.btnClearSms.PerformClick()
+        f.btnReadSMSs.PerformClick()
+        Check(Query("select * from incomesms where telnum = '01009876546'").Rows.Count = 0, "cleared SMS are not read")
     End Sub
 
     Public Sub BalanceQueriesAnd3GAndOtherScreens()
