@@ -294,11 +294,11 @@ stope:
         If SP1.IsOpen Then SP1.Close()
     End Sub
 
-    Private Sub frmCharges_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmCharges_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         End
     End Sub
 
-    Private Sub frmChargeS_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmChargeS_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' RefreshNets runs before the data loads because it may end the process when no usable
         ' modem is found.
