@@ -60,18 +60,32 @@ Public Class ChargeSTests
     End Sub
 
     Public Sub ChargeQueueBooksDoneAndFault()
-        Dim f = Open(1, 10, 1, 600, 2, 25)
+        Dim f = Open(1, 10, 1, 600, 2, 25, 3, 15)
         Order(f, "01212345678", "10")
         Order(f, "01012345678", "25")
+        Order(f, "01112345678", "15")
         Order(f, "01211111111", "600")
         f.btnOKCharge.PerformClick()
         Pump(500)
-        Check(Query("SELECT * FROM chargedone WHERE etel IN ('01212345678', '01012345678')").Rows.Count = 2, "two chargedone rows")
+        Check(Query("SELECT * FROM chargedone WHERE etel IN ('01212345678', '01012345678', '01112345678')").Rows.Count = 3, "three chargedone rows")
         Check(Query("SELECT * FROM FaultDone WHERE etel = '01211111111'").Rows.Count = 1, "the refused one in FaultDone")
-        Check(Query("SELECT * FROM incomereps").Rows.Count = 3, "three incomereps rows")
+        Check(Query("SELECT * FROM incomereps").Rows.Count = 4, "four incomereps rows")
         Check(Query("SELECT * FROM okconfnums").Rows.Count = 0 AndAlso f.ErrorNums.RowCount = 1, "queue emptied, failure listed")
         f.btnCkBalance.PerformClick()
-        Check(Val(f.lblBalanceV.Text) = 975, "the Vodafone stand-in's balance is 25 lower")
+        f.btnValueE.PerformClick()
+        Check(Val(f.lblBalanceV.Text) = 975 AndAlso Val(f.lblBalanceE.Text) = 785, "the stand-ins' balances are lower")
+    End Sub
+
+    ' Wholesale rows (etype 2, entered on frmAddchargeInTotal) go through the same queue.
+    Public Sub WholesaleRowsChargedFromQueue()
+        Dim f = Open()
+        For Each row In {New Object() {"01212345678", 50, "1"}, New Object() {"01012345678", 60, "2"}, New Object() {"01112345678", 70, "3"}}
+            Exec("insert into okconfnums (etel, etime, edate, ecode, ename, enum, emony, etype, kcode, emonyval, kid) values (?, '10:00:00', ?, '0', 'shop', '0', ?, 2, ?, ?, 1)", row(0), Date.Today, row(1), row(2), row(1))
+        Next
+        f.btnReadNums.PerformClick()
+        f.btnOKCharge.PerformClick()
+        Check(Query("SELECT * FROM chargedone WHERE etype = 2").Rows.Count = 3 AndAlso Query("SELECT * FROM FaultDone").Rows.Count = 0, "three wholesale rows charged")
+        Check(Val(f.lblBalanceV.Text) = 940 AndAlso Val(f.lblBalanceE.Text) = 730, "the balances shown drop by the amounts")
     End Sub
 
     Public Sub QueueRowDeletedAndFailureRetried()
