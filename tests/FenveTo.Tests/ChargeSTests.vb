@@ -24,6 +24,14 @@ Public Class ChargeSTests
         Pump(200)
     End Sub
 
+    ' Types a number into the next InputBox (an unnamed form under Mono) and presses OK.
+    Private Sub Answer(ByVal text As String)
+        Handlers("") = Sub(d)
+                           d.Controls.OfType(Of TextBox).First.Text = text
+                           d.DialogResult = DialogResult.OK
+                       End Sub
+    End Sub
+
     Public Sub OpensWithModemsByImsiAndTrialTimer()
         Dim f = Open()
         Check(f.lblM.Text = "COM4" AndAlso f.lblV.Text = "COM3" AndAlso f.lblE.Text = "COM2", "each modem in its carrier's slot by IMSI")
@@ -141,8 +149,14 @@ Public Class ChargeSTests
     Public Sub ModemButtonsAndOtherScreens()
         Dim f = Open()
         f.btn3GM.PerformClick()
+        Answer("01212345678")
+        f.btnSmsM.PerformClick()
+        Answer("01012345678")
+        f.btnSmsV.PerformClick()
         Pump(300)
-        Check(File.ReadAllText(Path.Combine(Dir, "modem-COM4.log")).Contains("<- AT^SYSCFG=14,0,3FFFFFFF,1,2"), "the 3G setting reaches the Mobinil modem")
+        Dim m As String = File.ReadAllText(Path.Combine(Dir, "modem-COM4.log"))
+        Check(m.Contains("<- AT^SYSCFG=14,0,3FFFFFFF,1,2") AndAlso m.Contains("<- ATD01212345678;"), "3G setting and call reach the Mobinil modem")
+        Check(File.ReadAllText(Path.Combine(Dir, "modem-COM3.log")).Contains("SMS sent to 01012345678"), "the test SMS leaves the Vodafone modem")
         f.btnImpSms.PerformClick()
         f.btnRepSms.PerformClick()
         f.btnRepChargs.PerformClick()
