@@ -102,11 +102,18 @@ Public Class ChargeSTests
         f.lblDelKid.Text = f.ConfNums.Item(8, 0).Value
         f.btnDelConfAll.PerformClick()
         Check(Query("SELECT * FROM okconfnums").Rows.Count = 0 AndAlso Query("SELECT * FROM wantednumsDel WHERE etel = '01212345678'").Rows.Count = 1, "the queued row moves to wantednumsDel")
-        Exec("insert into FaultDone (ecode, ename, etel, emony, etime, edate, kcode, enum, etype, emonyval, kid) values ('0', '', '01211111111', 5, '10:00:00', ?, '1', '0', 1, 6, 77)", Date.Today)
+        For Each kid As Integer In {77, 78}    ' as chargethisRow books them: no emonyval
+            Exec("insert into FaultDone (ecode, ename, etel, emony, etime, edate, kcode, enum, etype, kid) values ('0', '', ?, 5, '10:00:00', ?, '1', '0', 1, ?)", "0121111111" & kid Mod 10, Date.Today, kid)
+        Next
         f.btnReadNums.PerformClick()
-        f.lblRet01.Text = f.ErrorNums.Item(8, 0).Value
+        Check(f.ErrorNums.RowCount = 2, "today's failures listed")
+        f.lblRet01.Text = "77"
         f.btnRet01.PerformClick()
-        Check(Query("SELECT * FROM FaultDone").Rows.Count = 0 AndAlso Query("SELECT * FROM okconfnums WHERE etel = '01211111111' AND kid = 77").Rows.Count = 1, "the failure goes back to the queue")
+        f.lblRet01.Text = "78"
+        f.btnDelAll.PerformClick()
+        Check(Query("SELECT * FROM FaultDone").Rows.Count = 0 AndAlso f.ErrorNums.RowCount = 0, "the failures leave the list")
+        Check(Query("SELECT * FROM okconfnums WHERE etel = '01211111117' AND kid = 77").Rows.Count = 1, "the retried one is queued again")
+        Check(Query("SELECT * FROM wantednumsDel WHERE etel = '01211111118'").Rows.Count = 1, "the discarded one is archived")
     End Sub
 
     Public Sub SmsReadIntoItsTablesAndCleared()
@@ -119,7 +126,7 @@ Public Class ChargeSTests
         Check(Query("SELECT * FROM incomesms WHERE telnum = '01012345678' AND emony = 25 AND ecomp = 2").Rows.Count = 1, "the Vodafone SMS in incomesms")
         Check(Query("SELECT * FROM incomesms WHERE telnum = '01112345678' AND emony = 15 AND ecomp = 3").Rows.Count = 1, "the Etisalat SMS in incomesms")
         Check(Val(f.lblBalanceM.Text) = 490, "the Mobinil balance from its SMS")
-        DropSms("M", "Mobinil", "Your balance for the product(s) eTopUp: 490 EGP")
+        DropSms("M", "Mobinil", "Recharging of EGP 5 To 01299999999 done successfully. Your new balance is EGP 485")
         f.btnClearSms.PerformClick()
         f.btnReadSMSs.PerformClick()
         Check(Query("SELECT * FROM incomesms").Rows.Count = 3, "nothing left to read after clearing")
