@@ -1,0 +1,93 @@
+' The wholesale charge screen frmChargeE (menu btnChargeLarge) against the three modem stand-ins.
+Public Class ChargeETests
+
+    ' Opens the screen as a user does; it finds the modems by IMSI on COM4/3/2.
+    Private Function OpenScreen() As FenveTo.frmChargeE
+        StartModems()
+        LogIn()
+        Forms.frmMain.btnChargeLarge.PerformClick()
+        Pump(1500)
+        Return Forms.frmChargeE
+    End Function
+
+    ' Types an order into the entry fields, previews and confirms it.
+    Private Sub EnterOrder(ByVal f As FenveTo.frmChargeE, ByVal number As String, ByVal amount As String)
+        f.txtNumber.Text = number
+        f.txtEmony.Text = amount
+        f.btnAddNumber.PerformClick()
+        Pump(300)
+        f.btnOKPrev.PerformClick()
+        Pump(300)
+    End Sub
+
+    Public Sub OpenFindsModemsAndOrderShowsOnPreviewAndQueue()
+        Dim f = OpenScreen()
+        Check(f.lblM.Text = "COM4" AndAlso f.lblV.Text = "COM3" AndAlso f.lblE.Text = "COM2", "modems found by IMSI on their ports")
+        Check(f.chkM.Checked AndAlso f.chkV.Checked AndAlso f.chkE.Checked AndAlso f.Timer1.Enabled, "carriers ticked, trial timer running")
+        f.btnPreview.PerformClick()
+        Pump(300)
+        f.txtNumber.Text = "01012345678"
+        f.txtEmony.Text = "600"
+        f.btnAddNumber.PerformClick()
+        Pump(300)
+        Check(f.RBV.Checked AndAlso f.Prev.Visible, "Vodafone picked by prefix, preview shown")
+        Check(Forms.frmPreview.txtNumPrev.Text = "01012345678" AndAlso Forms.frmPreview.txtPrevMony.Text = "600" AndAlso Forms.frmPreview.txtType.Text = "جملة", "the customer's view shows the order")
+        f.btnOKPrev.PerformClick()
+        Pump(300)
+        Check(Forms.frmPreview.txtNumPrev.Text = "شكرا لك", "the customer is thanked")
+        Dim q = Query("SELECT * FROM okconfnums WHERE etel = '01012345678'")
+        Check(q.Rows.Count = 1 AndAlso Val(q.Rows(0)("kcode")) = 2 AndAlso Val(q.Rows(0)("etype")) = 2 AndAlso Val(q.Rows(0)("emony")) = 600, "one wholesale Vodafone order queued")
+        Check(f.ConfNums.RowCount = 1, "the order shows in the queue grid")
+    End Sub
+
+    ' An amount under the wholesale minimum (DefTypeMony 500) asks first; No keeps it out.
+    Public Sub AmountBelowMinimumAnsweredNoIsNotPreviewed()
+        Dim f = OpenScreen()
+        Dialogs.Replies.Enqueue(DialogResult.No)
+        f.txtNumber.Text = "01112345678"
+        f.txtEmony.Text = "100"
+        f.btnAddNumber.PerformClick()
+        Pump(300)
+        Check(SawMessage("اصغر من الحد المسموح") AndAlso Not f.Prev.Visible, "asked about the small amount, no preview")
+    End Sub
+
+    ' Vodafone and Etisalat (its wholesale dialogue) go through; one above the Vodafone balance is refused.
+    Public Sub ChargingQueueWritesChargedoneAndFaultDone()
+        Dim f = OpenScreen()
+        EnterOrder(f, "01012345678", "600")
+        EnterOrder(f, "01112345678", "500")
+        EnterOrder(f, "01098765432", "900")
+        f.btnOKCharge.PerformClick()
+        Pump(500)
+        Check(Query("SELECT * FROM chargedone WHERE etel = '01012345678' AND Kcode = '2'").Rows.Count = 1, "Vodafone order in chargedone")
+        Check(Query("SELECT * FROM chargedone WHERE etel = '01112345678' AND Kcode = '3'").Rows.Count = 1, "Etisalat order in chargedone")
+        Check(Query("SELECT * FROM FaultDone WHERE etel = '01098765432'").Rows.Count = 1, "refused order in FaultDone")
+        Check(Query("SELECT * FROM incomereps").Rows.Count = 3 AndAlso Query("SELECT * FROM okconfnums").Rows.Count = 0, "every attempt logged, queue empty")
+        f.btnCkBalance.PerformClick()
+        f.btnValueE.PerformClick()
+        Check(Val(f.lblBalanceV.Text) = 400 AndAlso Val(f.lblBalanceE.Text) = 300, "stand-in balances lowered: " & f.lblBalanceV.Text & " / " & f.lblBalanceE.Text)
+    End Sub
+
+    Public Sub SmsInInboxIsReadIntoItsTable()
+        Dim f = OpenScreen()
+        DropSms("E", "Etisalat", "You have successfully received 500.00 EGP from 201112345670")
+        f.btnReadSMSs.PerformClick()
+        Pump(300)
+        Check(Query("SELECT * FROM ImpSms WHERE telnum = '01112345670' AND emony = 500").Rows.Count = 1, "the purchase SMS lands in ImpSms")
+    End Sub
+
+    Public Sub PhoneBookEntrySavedIsFoundBySearch()
+        Dim f = OpenScreen()
+        f.btnNew.PerformClick()
+        f.txtEname.Text = "Ahmed Shop"
+        f.txtTelNum.Text = "01212345678"
+        f.btnSave.PerformClick()
+        Check(Query("SELECT * FROM phonebook WHERE telnum = '01212345678' AND etype = 2 AND ecomp = 1").Rows.Count = 1, "the customer's number is saved")
+        f.txtEname.Text = ""
+        f.lstTelNums.Items.Clear()
+        f.txtTelNum.Text = "01212345678"
+        f.btnSearch.PerformClick()
+        Check(f.txtEname.Text = "Ahmed Shop" AndAlso f.lstTelNums.Items.Contains("01212345678"), "search by number finds the customer")
+    End Sub
+
+End Class
