@@ -51,32 +51,74 @@ Public Class ChargeETests
         Check(SawMessage("اصغر من الحد المسموح") AndAlso Not f.Prev.Visible, "asked about the small amount, no preview")
     End Sub
 
-    ' Vodafone and Etisalat (its wholesale dialogue) go through; one above the Vodafone balance is refused.
+    ' Mobinil, Vodafone and Etisalat (its wholesale dialogue) go through; one above the Vodafone balance is refused.
     Public Sub ChargingQueueWritesChargedoneAndFaultDone()
         Dim f = OpenScreen()
         EnterOrder(f, "01012345678", "600")
         EnterOrder(f, "01112345678", "500")
         EnterOrder(f, "01098765432", "900")
+        EnterOrder(f, "01212345678", "500")
         f.btnOKCharge.PerformClick()
         Pump(500)
         Check(Query("SELECT * FROM chargedone WHERE etel = '01012345678' AND Kcode = '2'").Rows.Count = 1, "Vodafone order in chargedone")
         Check(Query("SELECT * FROM chargedone WHERE etel = '01112345678' AND Kcode = '3'").Rows.Count = 1, "Etisalat order in chargedone")
+        Check(Query("SELECT * FROM chargedone WHERE etel = '01212345678' AND Kcode = '1'").Rows.Count = 1, "Mobinil order in chargedone")
         Check(Query("SELECT * FROM FaultDone WHERE etel = '01098765432'").Rows.Count = 1, "refused order in FaultDone")
-        Check(Query("SELECT * FROM incomereps").Rows.Count = 3 AndAlso Query("SELECT * FROM okconfnums").Rows.Count = 0, "every attempt logged, queue empty")
+        Check(Query("SELECT * FROM incomereps").Rows.Count = 4 AndAlso Query("SELECT * FROM okconfnums").Rows.Count = 0, "every attempt logged, queue empty")
         f.btnCkBalance.PerformClick()
         f.btnValueE.PerformClick()
         Check(Val(f.lblBalanceV.Text) = 400 AndAlso Val(f.lblBalanceE.Text) = 300, "stand-in balances lowered: " & f.lblBalanceV.Text & " / " & f.lblBalanceE.Text)
+        ' The failed order, picked in its grid (column 8 is KID), is put back in the queue, then deleted from it.
+        f.lblRet01.Text = f.ErrorNums(8, 0).Value
+        f.btnRet01.PerformClick()
+        Check(Query("SELECT * FROM okconfnums WHERE etel = '01098765432'").Rows.Count = 1 AndAlso Query("SELECT * FROM FaultDone").Rows.Count = 0, "retry puts the failed order back in the queue")
+        f.lblDelKid.Text = f.ConfNums(8, 0).Value
+        f.btnDelConfAll.PerformClick()
+        Check(Query("SELECT * FROM okconfnums").Rows.Count = 0 AndAlso Query("SELECT * FROM wantednumsDel WHERE etel = '01098765432'").Rows.Count = 1, "deleting from the queue files it in wantednumsDel")
     End Sub
 
-    Public Sub SmsInInboxIsReadIntoItsTable()
+    ' SMS dropped into the inboxes are read into their tables; one there when the modems are cleared is gone.
+    Public Sub SmsReadIntoItsTableAndCleared()
         Dim f = OpenScreen()
         DropSms("E", "Etisalat", "You have successfully received 500.00 EGP from 201112345670")
+        DropSms("M", "Mobinil", "8115:Transfer of product eTopUp: 700 done by 01212345670. Your new balance of product(s) eTopUp: 17500")
+        DropSms("V", "Vodafone", "تم تحويل قيمة 50 جنيه الى رقم 01012345678 رصيدك الآن 950 جنيه")
         f.btnReadSMSs.PerformClick()
-        Pump(300)
-        Check(Query("SELECT * FROM ImpSms WHERE telnum = '01112345670' AND emony = 500").Rows.Count = 1, "the purchase SMS lands in ImpSms")
+        Check(Query("SELECT * FROM incomesms WHERE telnum = '01012345678' AND emony = 50 AND ecomp = 2").Rows.Count = 1, "the Vodafone sale SMS lands in incomesms")
+        Check(Query("SELECT * FROM ImpSms WHERE telnum = '01112345670' AND emony = 500").Rows.Count = 1, "the Etisalat purchase SMS lands in ImpSms")
+        Check(Query("SELECT * FROM ImpSms WHERE telnum = '01212345670' AND emony = 700").Rows.Count = 1, "the Mobinil purchase SMS lands in ImpSms")
+        DropSms("E", "Etisalat", "You have successfully received 300.00 EGP from 201112345671")
+        f.btnClearSms.PerformClick()
+        f.btnValueE.PerformClick()
+        f.btnReadSMSs.PerformClick()
+        Check(Query("SELECT * FROM ImpSms").Rows.Count = 2, "the cleared SMS is not read")
     End Sub
 
-    Public Sub PhoneBookEntrySavedIsFoundBySearch()
+    ' Call, test SMS and 3G go to the modems; the buttons to other screens open them.
+    Public Sub UtilityButtonsReachModemsAndOpenScreens()
+        Dim f = OpenScreen()
+        Dim typeNumber As Action(Of Form) = Sub(box)
+                                                 box.Controls.OfType(Of TextBox).First.Text = "01112345679"
+                                                 box.DialogResult = DialogResult.OK
+                                             End Sub
+        Handlers("") = typeNumber
+        f.btnSmsE.PerformClick()
+        Pump(500)
+        Check(f.SPE.ReadExisting.Contains("^ORIG"), "Etisalat modem dials")
+        Handlers("") = typeNumber
+        f.btnSmsV.PerformClick()
+        Pump(500)
+        Check(f.SPV.ReadExisting.Contains("+CMGS:"), "Vodafone modem sends the test SMS")
+        f.btn3GM.PerformClick()
+        f.btnEXcharge2.PerformClick()
+        f.btnRepSms.PerformClick()
+        f.btnRepChargs.PerformClick()
+        f.btnImpSms.PerformClick()
+        Pump(500)
+        Check(Forms.frmAddChargeIN.Visible AndAlso Forms.frmAnalyser.Visible AndAlso Forms.frmAnalyser2.Visible AndAlso Forms.frmImpSms.Visible, "the other screens are open")
+    End Sub
+
+    Public Sub PhoneBookEntrySavedIsFoundBySearchAndDeleted()
         Dim f = OpenScreen()
         f.btnNew.PerformClick()
         f.txtEname.Text = "Ahmed Shop"
@@ -88,6 +130,10 @@ Public Class ChargeETests
         f.txtTelNum.Text = "01212345678"
         f.btnSearch.PerformClick()
         Check(f.txtEname.Text = "Ahmed Shop" AndAlso f.lstTelNums.Items.Contains("01212345678"), "search by number finds the customer")
+        f.lstTelNums.SelectedIndex = 0
+        Check(f.txtNumber.Text = "01212345678" AndAlso f.lblClientName.Text = "Ahmed Shop", "picking the number fills the order entry")
+        f.btnDel.PerformClick()
+        Check(SawMessage("تم الحذف") AndAlso Query("SELECT * FROM phonebook WHERE telnum = '01212345678'").Rows.Count = 0, "the number is deleted")
     End Sub
 
 End Class
