@@ -42,7 +42,6 @@ Partial Public Class frmChargeE
         sLTUI = "AT+CUSD=1," + Chr(34) + ttr + Chr(34) + ",15"
         SPM.WriteLine(sLTUI + vbCr)
         Thread.Sleep(1000)
-        smsIn = SPM.ReadExisting()
         Application.DoEvents()
         j = 0
         Do
