@@ -53,7 +53,7 @@ Public Class frmAnalyser
         lstNumbers.Items.Clear()
 
         ' Loads every number charged on the picked date. Both parameters are ignored.
-        objDataTabletemp = objData.QueryDatabase("SELECT etel AS telnum FROM chargedone where  edate = #" & BDate.Value.Date & "# ")
+        objDataTabletemp = objData.QueryDatabase("SELECT telnum FROM chargedone where  edate = #" & BDate.Value.Date & "# ")
         Dim iRows As Integer
         If objDataTabletemp.Rows.Count > 0 Then
             For iRows = 0 To objDataTabletemp.Rows.Count - 1

@@ -25,7 +25,6 @@ Public Class frmSetup
         End If
 
         If SP1.IsOpen Then SP1.Close()
-        SP1.ReadTimeout = 500
 
         txtMcom.Text = ""
         txtVcom.Text = ""

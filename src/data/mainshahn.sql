@@ -140,7 +140,7 @@ CREATE TABLE chargedone (                 -- successful top-ups
     sheeft   INTEGER,
     euser    TEXT,
     KID      INTEGER,
-    telnum   TEXT                         -- only SELECTed (frmAnalyser.vb:56); never written
+    telnum   TEXT GENERATED ALWAYS AS (etel) VIRTUAL   -- the number frmAnalyser.vb:56 reads; written as etel
 );
 
 CREATE TABLE FaultDone (                  -- failed top-ups
