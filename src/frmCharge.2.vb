@@ -220,6 +220,7 @@ Partial Public Class frmCharge
 
         Next
 
+        EPort.ReadExisting()
     End Sub
 
 

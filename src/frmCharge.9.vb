@@ -90,7 +90,7 @@ Partial Public Class frmCharge
         End If
     End Sub
 
-    Private Sub ConfNums_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ConfNums.CellContentDoubleClick
+    Private Sub ConfNums_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ConfNums.CellContentDoubleClick, ConfNums.CellDoubleClick
         If e.ColumnIndex < 4 Then
             lblDelKid.Text = ConfNums(8, e.RowIndex).Value
         End If
@@ -429,7 +429,7 @@ Partial Public Class frmCharge
 
     End Sub
 
-    Private Sub ErrorNums_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ErrorNums.CellContentDoubleClick
+    Private Sub ErrorNums_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ErrorNums.CellContentDoubleClick, ErrorNums.CellDoubleClick
         If e.ColumnIndex < 4 Then
             lblRet01.Text = ErrorNums(8, e.RowIndex).Value
         End If

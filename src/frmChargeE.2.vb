@@ -322,6 +322,7 @@ Partial Public Class frmChargeE
             System.Threading.Thread.Sleep(150)
             Application.DoEvents()
         Next
+        EPort.ReadExisting()
     End Sub
 
 End Class

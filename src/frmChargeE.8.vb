@@ -655,7 +655,7 @@ L0:
     End Sub
 
 
-    Private Sub ErrorNums_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles ErrorNums.CellContentDoubleClick
+    Private Sub ErrorNums_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles ErrorNums.CellContentDoubleClick, ErrorNums.CellDoubleClick
         If e.ColumnIndex < 4 Then
             ' Column 8 holds the key used by the retry and delete buttons. Only a double-click on
             ' columns 0 to 3 picks it.

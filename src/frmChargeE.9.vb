@@ -188,7 +188,7 @@ Partial Class frmChargeE
         End If
     End Sub
 
-    Private Sub ConfNums_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ConfNums.CellContentDoubleClick
+    Private Sub ConfNums_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ConfNums.CellContentDoubleClick, ConfNums.CellDoubleClick
         If e.ColumnIndex < 4 Then
             lblDelKid.Text = ConfNums.Item(8, e.RowIndex).Value
         End If

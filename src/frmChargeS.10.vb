@@ -253,7 +253,7 @@ Partial Public Class frmChargeS
         End If
     End Sub
 
-    Private Sub ConfNums_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ConfNums.CellContentDoubleClick
+    Private Sub ConfNums_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ConfNums.CellContentDoubleClick, ConfNums.CellDoubleClick
         If e.ColumnIndex < 4 Then
             lblDelKid.Text = ConfNums.Item(8, e.RowIndex).Value
         End If

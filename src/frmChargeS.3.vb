@@ -123,6 +123,7 @@ Partial Public Class frmChargeS
             Thread.Sleep(150)
             Application.DoEvents()
         Next
+        EPort.ReadExisting()
     End Sub
     Private Function ExtractMsgM(ByVal Msgstr As String) As Boolean
         ' With On Error Resume Next, a missing marker (IndexOf = -1) or text too short for a

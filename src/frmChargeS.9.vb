@@ -568,7 +568,7 @@ stope:
         btnValueE.Enabled = True
     End Sub
 
-    Private Sub ErrorNums_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ErrorNums.CellContentDoubleClick
+    Private Sub ErrorNums_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles ErrorNums.CellContentDoubleClick, ErrorNums.CellDoubleClick
         ' when double click on cell get number to shift it to try again in next time
         ' we have to check if this number fully charged and we have only error in
         ' this hap because balance we have is less than balance that will charge

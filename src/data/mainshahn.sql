@@ -207,9 +207,8 @@ CREATE TABLE UnknownSms (                 -- writer subs exist but have no calle
 );
 
 -- ---------- seed: a fresh install, with no licence ----------
--- eid 1: fifteen zeros for the modem and "00000" for the state, encoded as frmMain.getUsbCodes reads
--- it (frmMain's encodeUsb, then its GetChecksum suffix): neither 55555 nor 22222, so the program
--- starts in its own trial. eid 2..4 empty: the first start asks for the carrier passwords.
+-- eid 1: a fresh install's code, with no licence, so the program starts in its own trial.
+-- eid 2..4 empty: the first start asks for the carrier passwords.
 -- eid 5 the charge type, eid 6 the maximum amount, eid 7 the trial count Encode7Bit("  1  ").
 INSERT INTO epasst (eid,epass) VALUES (1,'36D810868BC166305B6C38C3D96043182E069BC16CB1E10C67830D61B8186C0671');
 INSERT INTO epasst (eid,epass) VALUES (2,'');

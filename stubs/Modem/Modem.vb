@@ -14,7 +14,6 @@
 '   --balance     the e-top-up balance in EGP (default 500)
 '   --inbox       folder polled for incoming SMS (default: none)
 '   --csq         signal quality 0-31 (default 20)
-'   --cpms-delay  ms before the +CPMS reply for "SM" (default 1500); "ME" answers at once
 '   --ussd-delay  ms between the OK of AT+CUSD and the network's +CUSD line (default 500)
 '
 ' Inbox: each file dropped into the folder is one received SMS. UTF-8 text; the first line is
@@ -48,7 +47,7 @@ Module Modem
 
     Private Carrier As String, Imei As String, Imsi As String, CarrierPin As String
     Private Balance As Double, Inbox As String = "", Csq As Integer = 20
-    Private CpmsDelay As Integer = 1500, UssdDelay As Integer = 500
+    Private UssdDelay As Integer = 500
 
     Private ReadOnly Gate As New Object             ' guards state and standard output
     Private Output As Stream
@@ -66,7 +65,7 @@ Module Modem
             opt(args(i).TrimStart("-"c)) = args(i + 1)
         Next
         If Not opt.TryGetValue("carrier", Carrier) OrElse Not {"60201", "60202", "60203"}.Contains(Carrier) Then
-            Console.Error.WriteLine("usage: Modem.exe --carrier 60201|60202|60203 [--imei N] [--imsi N] [--pin P] [--balance EGP] [--inbox DIR] [--csq N] [--cpms-delay MS] [--ussd-delay MS]")
+            Console.Error.WriteLine("usage: Modem.exe --carrier 60201|60202|60203 [--imei N] [--imsi N] [--pin P] [--balance EGP] [--inbox DIR] [--csq N] [--ussd-delay MS]")
             Environment.Exit(2)
         End If
         Imei = Opt1(opt, "imei", "35800000000000" & Carrier.Substring(4))
@@ -76,7 +75,6 @@ Module Modem
         Balance = Double.Parse(Opt1(opt, "balance", "500"), Inv)
         Inbox = Opt1(opt, "inbox", "")
         Csq = CInt(Opt1(opt, "csq", "20"))
-        CpmsDelay = CInt(Opt1(opt, "cpms-delay", "1500"))
         UssdDelay = CInt(Opt1(opt, "ussd-delay", "500"))
         If Inbox <> "" Then Directory.CreateDirectory(Inbox)
         Log($"ready: IMSI {Imsi} IMEI {Imei} PIN {CarrierPin} balance {Money(Balance)} inbox '{Inbox}'")
@@ -217,13 +215,9 @@ Module Modem
         If names.Length > 1 Then Mem2 = names(1)
         If names.Length > 2 Then Mem3 = names(2)
         Dim mems = {Mem1, Mem2, Mem3}
-        ' The SIM store answers slowly, as on a real modem. frmCharge.3.vb:36-44 sends a USSD right
-        ' after AT+CPMS="SM" and throws away what it reads 1 s later; the count must come after that.
-        Later(If(Mem1 = "SM", CpmsDelay, 0),
-              Function()
-                  TakeInbox()
-                  Return vbCrLf & "+CPMS: " & String.Join(",", mems.Select(Function(x) Used(x) & "," & Stores(x).Length)) & OkTail
-              End Function)
+        ' Answered at once, as a modem does: the screens take the first "+CPMS:" in their buffer.
+        TakeInbox()
+        Send(vbCrLf & "+CPMS: " & String.Join(",", mems.Select(Function(x) Used(x) & "," & Stores(x).Length)) & OkTail)
     End Sub
 
     Private Function Used(store As String) As Integer

@@ -10,8 +10,7 @@
 #          (stop them with: kill $(cat <dir>/modems.pid)).
 #   MODEM_EXE  overrides the path of Modem.exe (default: bin/Debug/net48/Modem.exe next to this script).
 #
-# The modems (set FenveTo's todaysarch to manual COM numbers 4/3/2 and its charge passwords to these PINs;
-# the licence IMEI, IMStand, must be one of these IMEIs):
+# The modems (set FenveTo's todaysarch to manual COM numbers 4/3/2 and its charge passwords to these PINs):
 #   COM4  Mobinil   IMSI 60201…  IMEI 358000000000001  PIN 1234  balance 500 EGP   inbox <dir>/inbox/M
 #   COM3  Vodafone  IMSI 60202…  IMEI 358000000000002  PIN 5678  balance 1000 EGP  inbox <dir>/inbox/V
 #   COM2  Etisalat  IMSI 60203…  IMEI 358000000000003  PIN 4321  balance 800 EGP   inbox <dir>/inbox/E

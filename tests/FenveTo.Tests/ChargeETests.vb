@@ -68,11 +68,11 @@ Public Class ChargeETests
         f.btnCkBalance.PerformClick()
         f.btnValueE.PerformClick()
         Check(Val(f.lblBalanceV.Text) = 400 AndAlso Val(f.lblBalanceE.Text) = 300, "stand-in balances lowered: " & f.lblBalanceV.Text & " / " & f.lblBalanceE.Text)
-        ' The failed order, picked in its grid (column 8 is KID), is put back in the queue, then deleted from it.
-        f.lblRet01.Text = f.ErrorNums(8, 0).Value
+        ' The failed order, double-clicked in its grid, is put back in the queue, then deleted from it.
+        DoubleClickRow(f.ErrorNums, "01098765432")
         f.btnRet01.PerformClick()
         Check(Query("SELECT * FROM okconfnums WHERE etel = '01098765432'").Rows.Count = 1 AndAlso Query("SELECT * FROM FaultDone").Rows.Count = 0, "retry puts the failed order back in the queue")
-        f.lblDelKid.Text = f.ConfNums(8, 0).Value
+        DoubleClickRow(f.ConfNums, "01098765432")
         f.btnDelConfAll.PerformClick()
         Check(Query("SELECT * FROM okconfnums").Rows.Count = 0 AndAlso Query("SELECT * FROM wantednumsDel WHERE etel = '01098765432'").Rows.Count = 1, "deleting from the queue files it in wantednumsDel")
     End Sub
@@ -88,7 +88,7 @@ Public Class ChargeETests
         Check(Query("SELECT * FROM chargedone WHERE etype = 1").Rows.Count = 3, "three retail orders in chargedone: " & f.txtInfo.Text)
     End Sub
 
-    ' SMS dropped into the inboxes are read into their tables; one there when the modems are cleared is gone.
+    ' SMS dropped into the inboxes are read into their tables; one there when the modems are cleared is gone, one after is read.
     Public Sub SmsReadIntoItsTableAndCleared()
         Dim f = OpenScreen()
         DropSms("E", "Etisalat", "You have successfully received 500.00 EGP from 201112345670")
@@ -100,9 +100,14 @@ Public Class ChargeETests
         Check(Query("SELECT * FROM ImpSms WHERE telnum = '01212345670' AND emony = 700").Rows.Count = 1, "the Mobinil purchase SMS lands in ImpSms")
         DropSms("E", "Etisalat", "You have successfully received 300.00 EGP from 201112345671")
         f.btnClearSms.PerformClick()
-        f.btnValueE.PerformClick()
+        DropSms("E", "Etisalat", "You have successfully received 200.00 EGP from 201112345672")
+        DropSms("M", "Mobinil", "8115:Transfer of product eTopUp: 300 done by 01212345672. Your new balance of product(s) eTopUp: 17800")
+        DropSms("V", "Vodafone", "تم تحويل قيمة 40 جنيه الى رقم 01012345672 رصيدك الآن 910 جنيه")
         f.btnReadSMSs.PerformClick()
-        Check(Query("SELECT * FROM ImpSms").Rows.Count = 2, "the cleared SMS is not read")
+        Check(Query("SELECT * FROM ImpSms WHERE telnum = '01112345671'").Rows.Count = 0, "the cleared SMS is not read")
+        Check(Query("SELECT * FROM ImpSms WHERE telnum = '01112345672'").Rows.Count = 1, "the Etisalat SMS that came after the clear is read")
+        Check(Query("SELECT * FROM ImpSms WHERE telnum = '01212345672'").Rows.Count = 1, "the Mobinil SMS that came after the clear is read")
+        Check(Query("SELECT * FROM incomesms WHERE telnum = '01012345672'").Rows.Count = 1, "the Vodafone SMS that came after the clear is read")
     End Sub
 
     ' Call, test SMS and 3G go to the modems; the buttons to other screens open them.

@@ -99,7 +99,7 @@ Public Class ChargeSTests
     Public Sub QueueRowDeletedAndFailureRetried()
         Dim f = Open(1, 10)
         Order(f, "01212345678", "10")
-        f.lblDelKid.Text = f.ConfNums.Item(8, 0).Value
+        DoubleClickRow(f.ConfNums, "01212345678")
         f.btnDelConfAll.PerformClick()
         Check(Query("SELECT * FROM okconfnums").Rows.Count = 0 AndAlso Query("SELECT * FROM wantednumsDel WHERE etel = '01212345678'").Rows.Count = 1, "the queued row moves to wantednumsDel")
         For Each kid As Integer In {77, 78}    ' as chargethisRow books them: no emonyval
@@ -107,9 +107,9 @@ Public Class ChargeSTests
         Next
         f.btnReadNums.PerformClick()
         Check(f.ErrorNums.RowCount = 2, "today's failures listed")
-        f.lblRet01.Text = "77"
+        DoubleClickRow(f.ErrorNums, "01211111117")
         f.btnRet01.PerformClick()
-        f.lblRet01.Text = "78"
+        DoubleClickRow(f.ErrorNums, "01211111118")
         f.btnDelAll.PerformClick()
         Check(Query("SELECT * FROM FaultDone").Rows.Count = 0 AndAlso f.ErrorNums.RowCount = 0, "the failures leave the list")
         Check(Query("SELECT * FROM okconfnums WHERE etel = '01211111117' AND kid = 77").Rows.Count = 1, "the retried one is queued again")
@@ -128,8 +128,14 @@ Public Class ChargeSTests
         Check(Val(f.lblBalanceM.Text) = 490, "the Mobinil balance from its SMS")
         DropSms("M", "Mobinil", "Recharging of EGP 5 To 01299999999 done successfully. Your new balance is EGP 485")
         f.btnClearSms.PerformClick()
+        DropSms("M", "Mobinil", "Recharging of EGP 5 To 01211111112 done successfully. Your new balance is EGP 480")
+        DropSms("V", "Vodafone", "تم تحويل قيمة 20 جنيه الى رقم 01011111112 رصيدك الآن 955 جنيه")
+        DropSms("E", "Etisalat", "You have recharged 15 EGP to 201111111112. Your Balance 770.00 EGP. Thank you")
         f.btnReadSMSs.PerformClick()
-        Check(Query("SELECT * FROM incomesms").Rows.Count = 3, "nothing left to read after clearing")
+        Check(Query("SELECT * FROM incomesms WHERE telnum = '01299999999'").Rows.Count = 0, "nothing left to read after clearing")
+        Check(Query("SELECT * FROM incomesms WHERE telnum = '01211111112'").Rows.Count = 1, "the Mobinil SMS that came after the clear is read")
+        Check(Query("SELECT * FROM incomesms WHERE telnum = '01011111112'").Rows.Count = 1, "the Vodafone SMS that came after the clear is read")
+        Check(Query("SELECT * FROM incomesms WHERE telnum = '01111111112'").Rows.Count = 1, "the Etisalat SMS that came after the clear is read")
     End Sub
 
     Public Sub EtisalatBalanceAndPhoneBook()

@@ -17,10 +17,10 @@ Public Class ChargeTests
         Return Forms.frmCharge
     End Function
 
-    ' Clicks (or double-clicks) the row of a grid that shows this number, as the user does.
-    Private Sub ClickRow(ByVal grid As DataGridView, ByVal tel As String, Optional ByVal twice As Boolean = False)
+    ' Clicks the row of a grid that shows this number, as the user does.
+    Private Sub ClickRow(ByVal grid As DataGridView, ByVal tel As String)
         Dim row As Integer = Enumerable.Range(0, grid.RowCount).First(Function(i) CStr(grid(0, i).Value) = tel)
-        GetType(DataGridView).GetMethod(If(twice, "OnCellContentDoubleClick", "OnCellContentClick"), BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {New DataGridViewCellEventArgs(0, row)})
+        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {New DataGridViewCellEventArgs(0, row)})
     End Sub
 
     Private Function Count(ByVal table As String, ByVal tel As String) As Integer
@@ -67,10 +67,10 @@ Public Class ChargeTests
         Check(Count("wantednums", "01201111112") = 0 AndAlso Count("wantednumsDel", "01201111112") = 1, "a pending request deleted into the archive")
         f.btnConfirmAll.PerformClick()
         Check(Count("wantednums", "01101111113") = 0 AndAlso Count("okconfnums", "01101111113") = 1 AndAlso f.ConfNums.RowCount = 3, "confirm all")
-        ClickRow(f.ConfNums, "01001111114", True)
+        DoubleClickRow(f.ConfNums, "01001111114")
         f.btnDelConf.PerformClick()
         Check(Count("okconfnums", "01001111114") = 0 AndAlso Count("wantednums", "01001111114") = 1, "un-confirmed back to pending")
-        ClickRow(f.ConfNums, "01101111113", True)
+        DoubleClickRow(f.ConfNums, "01101111113")
         f.btnDelConfAll.PerformClick()
         Check(Count("okconfnums", "01101111113") = 0 AndAlso Count("wantednumsDel", "01101111113") = 1, "a confirmed request archived")
         f.btnDellWanted.PerformClick()
@@ -120,10 +120,10 @@ Public Class ChargeTests
         Dim f = OpenScreen()
         f.btnOKCharge.PerformClick()
         Check(Query("select * from FaultDone").Rows.Count = 2 AndAlso f.ErrorNums.RowCount = 2, "two failures listed")
-        ClickRow(f.ErrorNums, "01201111117", True)
+        DoubleClickRow(f.ErrorNums, "01201111117")
         f.btnRet01.PerformClick()
         Check(Count("FaultDone", "01201111117") = 0 AndAlso Query("select * from okconfnums where KID = 107").Rows.Count = 1, "retried failure back in okconfnums")
-        ClickRow(f.ErrorNums, "01201111118", True)
+        DoubleClickRow(f.ErrorNums, "01201111118")
         f.btnDelAll.PerformClick()
         Check(Count("FaultDone", "01201111118") = 0 AndAlso Count("wantednumsDel", "01201111118") = 1 AndAlso f.ErrorNums.RowCount = 0, "failure archived")
     End Sub
@@ -140,8 +140,14 @@ Public Class ChargeTests
         Check(f.lblBalanceM.Text = "475" AndAlso f.lblBalanceV.Text = "965", "balances from the SMS: " & f.lblBalanceM.Text & "/" & f.lblBalanceV.Text)
         DropSms("V", "Vodafone", "تم تحويل قيمة 45 جنيه الى رقم 01009876546 رصيدك الآن 920 جنيه")
         f.btnClearSms.PerformClick()
+        DropSms("M", "+201001234567", "Recharging of EGP 5 To 01009876547 done successfully. Your new balance is EGP 470")
+        DropSms("V", "Vodafone", "تم تحويل قيمة 15 جنيه الى رقم 01009876548 رصيدك الآن 905 جنيه")
+        DropSms("E", "Etisalat", "You have successfully received 50 EGP from 201009876549. Your Balance 950.00 EGP")
         f.btnReadSMSs.PerformClick()
         Check(Query("select * from incomesms where telnum = '01009876546'").Rows.Count = 0, "cleared SMS are not read")
+        Check(Query("select * from incomesms where telnum = '01009876547'").Rows.Count = 1, "the Mobinil SMS that came after the clear is read")
+        Check(Query("select * from incomesms where telnum = '01009876548'").Rows.Count = 1, "the Vodafone SMS that came after the clear is read")
+        Check(Query("select * from ImpSms where telnum = '01009876549'").Rows.Count = 1, "the Etisalat SMS that came after the clear is read")
     End Sub
 
     Public Sub BalanceQueriesAnd3GAndOtherScreens()

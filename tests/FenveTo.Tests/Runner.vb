@@ -113,6 +113,16 @@ Public Module Runner
         Loop While Now < until
     End Sub
 
+    ' Double-clicks the row of a grid that shows this number, as a user does: the pointer goes to
+    ' its first cell and the grid gets the DoubleClick a mouse raises, which it hit-tests into its
+    ' cell events (under Mono CellDoubleClick, never CellContentDoubleClick).
+    Public Sub DoubleClickRow(ByVal grid As DataGridView, ByVal tel As String)
+        Dim row As Integer = Enumerable.Range(0, grid.RowCount).First(Function(i) CStr(grid(0, i).Value) = tel)
+        Dim cell As Drawing.Rectangle = grid.GetCellDisplayRectangle(0, row, False)
+        Cursor.Position = grid.PointToScreen(New Drawing.Point(cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2))
+        GetType(DataGridView).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {EventArgs.Empty})
+    End Sub
+
     Public Sub Check(ByVal condition As Boolean, ByVal what As String)
         If Not condition Then Throw New Exception("expected: " & what)
     End Sub

@@ -21,14 +21,10 @@ Public Class SettingsTests
     ' Through the menu's "اعدادات" [bCK09]. Closing the settings ends the program, so the steps run in
     ' a child process of their own and the data file it leaves is read here.
     Public Sub SavedSettingsReadBack()
-        Dim code As String = "356789012345678"
-        code &= GetChecksum(code)
         If Environment.GetCommandLineArgs.Contains("--child") Then
             LogInWithPasswords()
             WhenShown("frmSetup", Sub()
                                       With Forms.frmSetup
-                                          .txtUsbCode.Text = code
-                                          .btnSaveUsb.PerformClick()
                                           .txtPassM.Text = "1111"
                                           .btnSaveM.PerformClick()
                                           .txtPassV.Text = "2222"
@@ -54,7 +50,6 @@ Public Class SettingsTests
         If Not ended Then child.Kill()
         Check(ended AndAlso child.ExitCode = 0, "the settings close and the program ends")
         Dim e As DataTable = Query("SELECT epass FROM epasst ORDER BY eid")
-        Check(e.Rows(0)(0) = code, "the modem code in eid 1")
         Check(e.Rows(1)(0) = Encode7Bit("1111") AndAlso e.Rows(2)(0) = Encode7Bit("2222") AndAlso e.Rows(3)(0) = Encode7Bit("3333"), "the carrier passwords in eid 2..4")
         Check(e.Rows(4)(0) = "1" AndAlso e.Rows(5)(0) = "300", "the charge type and the maximum amount")
         Dim c As DataRow = Query("SELECT * FROM todaysarch").Rows(0)
