@@ -6,23 +6,29 @@ Public Class LoginForm1
 
 
     Private Sub Reset()
-        On Error Resume Next
+        On Error GoTo ResetFailed
 
         objData2 = New CData(Application.StartupPath & MainDbPath)
 
+        Exit Sub
+ResetFailed:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
     Private Sub LoadAllUsers()
-        On Error Resume Next
+        On Error GoTo LoadFailed
         LstNames.Items.Clear()
         objDataTabletemp2 = objData2.QueryDatabase("SELECT distinct ename  FROM Eusers ")
         For i As Integer = 0 To objDataTabletemp2.Rows.Count - 1
             LstNames.Items.Add(objDataTabletemp2.Rows(i).Item("ename"))
         Next
 
+        Exit Sub
+LoadFailed:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
 
     Private Sub GetUserPolicy()
-        On Error Resume Next
+        On Error GoTo PolicyFailed
 
         objDataTabletemp2 = objData2.QueryDatabase("SELECT  *  FROM Eusers where ename ='" & Replace(LstNames.Text, "'", "''") & "'")
 
@@ -46,7 +52,7 @@ Public Class LoginForm1
 
 
                 objData2.DatabaseCommand("Insert Into EntryLog (edate,etime,euser) Values (#" & _
-                                             Date.Today & _
+                                             Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & _
                                              "#,'" & TimeOfDay.TimeOfDay.ToString & _
                                              "','" & Replace(Usrname, "'", "''") & "')")
                 frmMain.Show()
@@ -63,6 +69,9 @@ Public Class LoginForm1
         End If
 
 
+        Exit Sub
+PolicyFailed:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
 
     Private Sub getUsbCodes()
