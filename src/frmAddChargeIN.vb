@@ -361,7 +361,9 @@ Public Class frmAddChargeIN
 
         ' etype 1 matches the filter used by every client lookup. ecomp comes from the radio
         ' buttons, which the number's prefix sets.
+        Err.Clear()
         objData2.DatabaseCommand("Insert Into phonebook (ecode,ecomp,telnum,etype ,ename) Values (" & Val(txtEcode.Text.Trim) & "," & tempcomp & ",'" & txtTelNum.Text.Trim.Replace("'", "''") & "',1,'" & txtEname.Text.Trim.Replace("'", "''") & "')")
+        If Err.Number <> 0 Then Exit Sub
         Tempstr = "تم اضافة الرقم  " & txtTelNum.Text.Trim & " الى العميل " & txtEname.Text.Trim & " بنجاح "
         ' Tempstr is built first because GetClientData empties txtEname and txtTelNum before
         ' reloading them.
@@ -374,6 +376,7 @@ Public Class frmAddChargeIN
         If txtTelNum.Text.Trim = "" Then Exit Sub
         ' This removes every row with this number, whatever the client or etype.
         objData2.DatabaseCommand("delete from phonebook where telnum = '" + txtTelNum.Text.Trim.Replace("'", "''") + "' ")
+        If Err.Number <> 0 Then Exit Sub
         MsgBox("تم الحذف", MsgBoxStyle.Information, "برنامج الشحن")
     End Sub
 
@@ -423,7 +426,7 @@ Public Class frmAddChargeIN
         ' This handler has no On Error Resume Next, so a failing insert raises instead of being
         ' skipped. etype is fixed at 1, kcode is the carrier from the radio buttons, emonyval
         ' comes from GetMonyVal and kid from GetEidToday.
-        objData2.DatabaseCommand("Insert Into okconfnums (etel,etime,edate,ecode,ename,enum,emony,etype,kcode,emonyval,kid) Values ('" & txtNumPrev.Text.Trim.Replace("'", "''") & "','" & TimeOfDay.TimeOfDay.ToString() & "',#" & Today.Date & "#,'0','" & lblClientName.Text.Trim.Replace("'", "''") & "','0'," & Val(txtPrevMony.Text) & ",1," & tempcomp & " , " & GetMonyVal(Val(txtPrevMony.Text)) & " , " & GetEidToday() & " )")
+        objData2.DatabaseCommand("Insert Into okconfnums (etel,etime,edate,ecode,ename,enum,emony,etype,kcode,emonyval,kid) Values ('" & txtNumPrev.Text.Trim.Replace("'", "''") & "','" & TimeOfDay.TimeOfDay.ToString() & "',#" & Today.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'0','" & lblClientName.Text.Trim.Replace("'", "''") & "','0'," & Val(txtPrevMony.Text) & ",1," & tempcomp & " , " & GetMonyVal(Val(txtPrevMony.Text)) & " , " & GetEidToday() & " )")
 
         ' The message is built before the fields it reads are cleared below.
         Tempstr = "تم اضافة طلب شحن مبلغ  " & Val(txtPrevMony.Text) & " الى الرقم " & txtNumPrev.Text.Trim & " بنجاح "
@@ -499,6 +502,7 @@ Public Class frmAddChargeIN
             txtTelNum.Text = ""
             txtNumber.Text = ""
             GetClientDataName()
+            Exit Sub
         End If
 
         lblInfo.Text = ""
