@@ -297,7 +297,9 @@ Public Class frmAddchargeInTotal
             iComp = 3
         End If
 
+        Err.Clear()
         objData2.DatabaseCommand("Insert Into phonebook (ecode,ecomp,telnum,etype ,ename) Values (" + CStr(Val(txtEcode.Text.Trim)) + "," + iComp.ToString + ",'" + txtTelNum.Text.Trim.Replace("'", "''") + "',2,'" + txtEname.Text.Trim.Replace("'", "''") + "')")
+        If Err.Number <> 0 Then Exit Sub
         ' The message is built before GetClientData, because that call clears txtTelNum.
         Tempstr = "تم اضافة الرقم  " + txtTelNum.Text.Trim + " الى العميل " + txtEname.Text.Trim + " بنجاح "
 
@@ -310,6 +312,7 @@ Public Class frmAddchargeInTotal
         If txtTelNum.Text.Trim = "" Then Exit Sub
         ' This removes every phonebook row with this number, whatever its code or type.
         objData2.DatabaseCommand("delete from phonebook where telnum = '" + txtTelNum.Text.Trim.Replace("'", "''") + "' ")
+        If Err.Number <> 0 Then Exit Sub
         MsgBox("تم الحذف", MsgBoxStyle.Information, "نجم المبيعات")
     End Sub
 
@@ -349,7 +352,7 @@ Public Class frmAddchargeInTotal
         End If
         ' ecode and enum are stored as '0' and etype as 2. kid comes from GetEidToday. The amount
         ' is read from the preview box, so the insert must run before that box is cleared.
-        Dim sqq As String = "Insert Into okconfnums (etel,etime,edate,ecode,ename,enum,emony,emonyval,etype,kcode,kid) Values ('" & txtNumPrev.Text.Trim.Replace("'", "''") & "','" & TimeOfDay.TimeOfDay.ToString & "'," & "#" & Today.Date & "#" & ",'" & "0" & "','" & lblClientName.Text.Trim.Replace("'", "''") & "'" & ",'" & "0" & "'," & Val(txtPrevMony.Text) & "," & Val(txtPrevMony.Text) & "," & "2" & "," & iType.ToString & " , " & GetEidToday.ToString & " )"
+        Dim sqq As String = "Insert Into okconfnums (etel,etime,edate,ecode,ename,enum,emony,emonyval,etype,kcode,kid) Values ('" & txtNumPrev.Text.Trim.Replace("'", "''") & "','" & TimeOfDay.TimeOfDay.ToString & "'," & "#" & Today.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#" & ",'" & "0" & "','" & lblClientName.Text.Trim.Replace("'", "''") & "'" & ",'" & "0" & "'," & Val(txtPrevMony.Text) & "," & Val(txtPrevMony.Text) & "," & "2" & "," & iType.ToString & " , " & GetEidToday.ToString & " )"
         objData2.DatabaseCommand(sqq)
         Tempstr = "تم اضافة طلب شحن مبلغ  " & Val(txtPrevMony.Text) & " الى الرقم " & txtNumPrev.Text.Trim & " بنجاح "
         txtNumber.Text = ""
@@ -412,8 +415,9 @@ Public Class frmAddchargeInTotal
                 txtTelNum.Text = ""
                 txtNumber.Text = ""
                 GetClientDataName()
+            Else
+                lblInfo.Text = ""
             End If
-            lblInfo.Text = ""
         End If
     End Sub
 
