@@ -53,7 +53,7 @@ Public Class frmAnalyser
         lstNumbers.Items.Clear()
 
         ' Loads every number charged on the picked date. Both parameters are ignored.
-        objDataTabletemp = objData.QueryDatabase("SELECT telnum FROM chargedone where  edate = #" & BDate.Value.Date & "# ")
+        objDataTabletemp = objData.QueryDatabase("SELECT telnum FROM chargedone where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# ")
         Dim iRows As Integer
         If objDataTabletemp.Rows.Count > 0 Then
             For iRows = 0 To objDataTabletemp.Rows.Count - 1
@@ -104,18 +104,19 @@ Public Class frmAnalyser
 
         ' Mode 1 is an exact number, 2 the picked date, 4 a LIKE pattern, 5 an amount on the
         ' picked date, and 6 a shift. eeDB is ignored in mode 2.
+        objDataTabletemp = New DataTable
         If eflage = 1 Then
             ' Single quotes are doubled so the text stays inside the SQL literal.
             objDataTabletemp = objData.QueryDatabase("SELECT * FROM incomesms where  telnum =  '" & eeDB.Replace("'", "''") & "' " & eftxt & "  order by eid")
         ElseIf eflage = 2 Then
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM incomesms where  edate = #" & BDate.Value.Date & "#  " & eftxt & "  order by eid")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM incomesms where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  " & eftxt & "  order by eid")
 
         ElseIf eflage = 4 Then ' like query
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM incomesms where  telnum like  '" & eeDB.Replace("'", "''") & "' " & eftxt & "  order by eid")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM incomesms where  telnum like  '*" & eeDB.Replace("'", "''") & "*' " & eftxt & "  order by eid")
         ElseIf eflage = 5 Then
             ' Val gives 0 for text with no leading digits, so "abc" searches for amount 0 and "50"
             ' for amount 50.
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM incomesms where  edate = #" & BDate.Value.Date & "#  and emony = " & Val(eeDB) & eftxt & "  order by eid")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM incomesms where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  and emony = " & Val(eeDB).ToString(Globalization.CultureInfo.InvariantCulture) & eftxt & "  order by eid")
         ElseIf eflage = 6 Then
             objDataTabletemp = objData.QueryDatabase("SELECT * FROM incomesms where  sheeft = " & Val(eeDB) & eftxt & "  order by eid")
         End If
@@ -206,7 +207,7 @@ Public Class frmAnalyser
             MsgBox("حدد رقم  او مبلغ معين من فضلك", MsgBoxStyle.Critical, "نجم المبيعات")
         Else
             ' Eleven characters means a full number and four or fewer means an amount. Any other
-            ' length is passed unchanged as the LIKE pattern.
+            ' length is searched as a part of the number.
             If txtTelNum.Text.Trim.Length = 11 Then
                 GetAllSmsfromDB(txtTelNum.Text.Trim, 1)
             ElseIf txtTelNum.Text.Trim.Length <= 4 Then
@@ -272,6 +273,7 @@ Public Class frmAnalyser
 
         xlWorkBook.SaveAs(eFileName)
         xlWorkBook.Close()
+        xlApp.Quit()
         ' The COM references are released so the Excel instance is not held by this process.
         releaseObject(xlApp)
         releaseObject(xlWorkBook)
