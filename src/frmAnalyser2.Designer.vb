@@ -213,7 +213,7 @@ Partial Class frmAnalyser2
         '
         'SFD
         '
-        Me.SFD.DefaultExt = "*.jpg"
+        Me.SFD.DefaultExt = "xls"
         '
         'btnEdate
         '
