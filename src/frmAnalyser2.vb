@@ -145,13 +145,14 @@ Public Class frmAnalyser2
         ' Modes are 1 exact phone, 2 selected date, 4 phone containing the text, 5 amount on the
         ' selected date, 6 shift and 7 user. Quotes in text input are doubled before being put
         ' into the SQL.
+        objDataTabletemp = New DataTable
         If eflage = 1 Then
             ' eDB is a telephone number
             objDataTabletemp = objData.QueryDatabase("SELECT * FROM chargedone where  etel =  '" & Replace(eeDB, "'", "''") & "' " & sTemp & "  order by rid")
 
         ElseIf eflage = 2 Then
             ' search by the selected date
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM chargedone where  edate = #" & BDate.Value.Date & "#  " & sTemp & "  order by rid")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM chargedone where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  " & sTemp & "  order by rid")
 
         ElseIf eflage = 4 Then
             ' eDB is a telephone number
@@ -159,7 +160,7 @@ Public Class frmAnalyser2
 
         ElseIf eflage = 5 Then
             '  eDB is mony
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM chargedone where  edate = #" & BDate.Value.Date & "#  and emony = " & Str(Val(eeDB)) & sTemp & "  order by rid")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM chargedone where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  and emony = " & Str(Val(eeDB)) & sTemp & "  order by rid")
 
         ElseIf eflage = 6 Then
             ' eDB is sheeft number
@@ -183,7 +184,7 @@ Public Class frmAnalyser2
                 SDrow(3) = Val(objDataTabletemp.Rows(i)("emony"))
                 ' lblMony is reset to "0" above and works as the running total. Amounts 10, 25 and
                 ' 5 give 40.
-                lblMony.Text = Val(lblMony.Text) + Val(objDataTabletemp.Rows(i)("emony"))
+                lblMony.Text = (Val(lblMony.Text) + Val(objDataTabletemp.Rows(i)("emony"))).ToString(Globalization.CultureInfo.InvariantCulture)
 
                 If Val(objDataTabletemp.Rows(i)("kcode")) = 1 Then
                     SDrow(4) = "موبينيل"
@@ -394,6 +395,7 @@ Public Class frmAnalyser2
             objWorksheets.SaveAs(sFilename)
 
             objWorksheets.Close()
+            objExcel.Quit()
 
 
             releaseObject(objExcel)
@@ -407,6 +409,7 @@ Public Class frmAnalyser2
         Else
             MsgBox("لا توجد اى خطوط ", MsgBoxStyle.Critical, "نجم المبيعات")
             objWorksheets.Close()
+            objExcel.Quit()
             releaseObject(objExcel)
             releaseObject(objWorksheets)
             releaseObject(objWorksheet)
