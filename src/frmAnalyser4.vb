@@ -87,16 +87,17 @@ Public Class frmAnalyser4
 
         ' eflage picks the query: 1 phone, 2 date, 4 phone LIKE, 5 date plus amount, 6 shift. Only
         ' 4, 5 and 6 are ordered by rid.
+        objDataTabletemp = New DataTable
         If (eflage = 1) Then
             objDataTabletemp = objData.QueryDatabase("SELECT * FROM wantednumsdel where  etel =  '" & eeDB.Replace("'", "''") & "' " & sqlstr & "  ")
         ElseIf (eflage = 2) Then
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM wantednumsdel where  edate = #" & BDate.Value.Date & "#  " & sqlstr & "")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM wantednumsdel where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  " & sqlstr & "")
         ElseIf (eflage = 4) Then
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM wantednumsdel where  etel like  '" & eeDB.Replace("'", "''") & "' " & sqlstr & "  order by rid")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM wantednumsdel where  etel like  '*" & eeDB.Replace("'", "''") & "*' " & sqlstr & "  order by rid")
         ElseIf (eflage = 5) Then
             ' The amount search is limited to the BDate day. Val turns text that is not a number
             ' into 0.
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM wantednumsdel where  edate = #" & BDate.Value.Date & "#  and emony = " & Val(eeDB) & sqlstr & "  order by rid")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM wantednumsdel where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  and emony = " & Val(eeDB).ToString(Globalization.CultureInfo.InvariantCulture) & sqlstr & "  order by rid")
         ElseIf (eflage = 6) Then
             objDataTabletemp = objData.QueryDatabase("SELECT * FROM wantednumsdel where  sheeft = " & Val(eeDB) & sqlstr & "  order by rid")
         End If
@@ -108,7 +109,7 @@ Public Class frmAnalyser4
                 objrow(2) = Val(objDataTabletemp.Rows(rowCTR).Item("emony"))
                 ' The total is kept as label text and read back with Val on each row. For example,
                 ' rows of 10 and 25 leave "35".
-                lblMony.Text = Val(lblMony.Text) + Val(objDataTabletemp.Rows(rowCTR).Item("emony"))
+                lblMony.Text = (Val(lblMony.Text) + Val(objDataTabletemp.Rows(rowCTR).Item("emony"))).ToString(Globalization.CultureInfo.InvariantCulture)
                 If (Val(objDataTabletemp.Rows(rowCTR).Item("kcode")) = 1) Then
                     objrow(3) = "موبينيل"
                 ElseIf (Val(objDataTabletemp.Rows(rowCTR).Item("kcode")) = 2) Then
@@ -266,6 +267,7 @@ Public Class frmAnalyser4
             MsgBox("لا توجد اى خطوط ", MsgBoxStyle.Critical, "نجم المبيعات")
         End If
         excelWrkbk.Close()
+        excelApp.Quit()
         ' All three COM references are released so the Excel process can end once the form lets go
         ' of them.
         releaseObject(excelApp)
