@@ -64,7 +64,7 @@ Partial Public Class frmCharge
     ''' Writes one row to incomesms. etime holds "messageDate - messageTime", while edate holds
     ''' today's date at insert time. ecomp carries whatever the caller passes, which is a new
     ''' balance in one branch and a flag elsewhere. Errors are skipped, so lblSmsC is still
-    ''' incremented when the lookup or insert failed.
+    ''' incremented when the lookup failed.
     ''' </summary>
     Private Sub AddSmsRep(ByVal eeTel As String, ByVal Etime As String, ByVal smstxt As String,
                           ByVal emony As Double, ByVal ecompe As Long, ByVal Edate As String)
@@ -82,8 +82,8 @@ Partial Public Class frmCharge
         strSQL = strSQL & "Values ("
 
         strSQL = strSQL & "'" & Replace(Edate, "'", "''") & " - " & Replace(Etime, "'", "''") & "', "
-        ' The literal is Date.Today in the current culture's date format.
-        strSQL = strSQL & "#" & Date.Today & "#, "
+        ' The literal is Date.Today in month-first invariant format.
+        strSQL = strSQL & "#" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, "
         strSQL = strSQL & "'" & Replace(smstxt, "'", "''") & "', "
         strSQL = strSQL & " " & emony & " , "
         strSQL = strSQL & " " & ecompe & " , "
@@ -92,8 +92,9 @@ Partial Public Class frmCharge
         strSQL = strSQL & "'" & Replace(eename, "'", "''") & "' , "
         strSQL = strSQL & "'" & Replace(eeTel, "'", "''") & "') "
 
+        Err.Clear()
         objDataSHN.DatabaseCommand(strSQL)
-        lblSmsC.Text = Val(lblSmsC.Text) + 1
+        If Err.Number = 0 Then lblSmsC.Text = Val(lblSmsC.Text) + 1
 
     End Sub
 
@@ -135,7 +136,7 @@ Partial Public Class frmCharge
         strSQL = strSQL & "(etime,edate,smstxt,emony,ecomp,sheeft,euser,ename,telnum)"
         strSQL = strSQL & "Values ("
         strSQL = strSQL & "'" & Replace(Edate, "'", "''") & " - " & Replace(Etime, "'", "''") & "', "
-        strSQL = strSQL & "#" & Date.Today & "#, "
+        strSQL = strSQL & "#" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, "
         strSQL = strSQL & "'" & Replace(smstxt, "'", "''") & "', "
         strSQL = strSQL & " " & emony & " , "
         strSQL = strSQL & " " & ecompe & " , "
@@ -145,6 +146,7 @@ Partial Public Class frmCharge
         strSQL = strSQL & "'" & Replace(eeTel, "'", "''") & "') "
 
         objDataSHN.DatabaseCommand(strSQL)
+        If Err.Number <> 0 Then txtInfo.Text = Err.Description & vbCrLf & txtInfo.Text
 
     End Sub
 
@@ -164,7 +166,7 @@ Partial Public Class frmCharge
         strSQL = strSQL & "(etime,edate,smstxt,emony,ecomp,sheeft,euser,telnum)"
         strSQL = strSQL & "Values ("
         strSQL = strSQL & "'" & Replace(ettime, "'", "''") & "', "
-        strSQL = strSQL & "#" & Date.Today & "#, "
+        strSQL = strSQL & "#" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, "
         strSQL = strSQL & "'" & Replace(smstxt, "'", "''") & "', "
         strSQL = strSQL & " " & emony & " , "
         strSQL = strSQL & " " & ecompe & " , "
@@ -173,6 +175,7 @@ Partial Public Class frmCharge
         strSQL = strSQL & "'" & Replace(eeTel, "'", "''") & "') "
 
         objDataSHN.DatabaseCommand(strSQL)
+        If Err.Number <> 0 Then txtInfo.Text = Err.Description & vbCrLf & txtInfo.Text
 
 
     End Sub
@@ -247,7 +250,14 @@ Partial Public Class frmCharge
         If Msgstr.Length > 6 Then
 
             epos = rmsg.IndexOf("+CMGR:")
+            Dim isListEntry As Boolean = (epos < 0)
+            If isListEntry Then epos = rmsg.IndexOf("+CMGL:")
             rmsg = rmsg.Substring(epos + 6, rmsg.Length - epos - 6)
+            ' List entries carry a leading index field, which is skipped.
+            If isListEntry Then
+                epos = rmsg.IndexOf(",")
+                rmsg = rmsg.Substring(epos + 1, rmsg.Length - epos - 1)
+            End If
 
             epos = rmsg.IndexOf(",")
             msgStat = rmsg.Substring(0, epos).Trim("""").Trim
@@ -273,7 +283,9 @@ Partial Public Class frmCharge
             rmsg = rmsg.Substring(epos + 1, rmsg.Length - epos - 1)
 
             epos = rmsg.IndexOf(vbNewLine & vbNewLine & "OK")
-            ' The body ends before the blank line and OK, and only its first line is kept.
+            If epos < 0 Then epos = rmsg.Length
+            ' The body ends before the blank line and OK, or at the end of the entry, and only its
+            ' first line is kept.
             msgSrng = rmsg.Substring(0, epos).Trim(Chr(34)).Trim(Chr(13)).Trim
             epos = msgSrng.IndexOf(vbNewLine)
             If epos >= 0 Then
@@ -344,9 +356,9 @@ Partial Public Class frmCharge
             ElseIf msgSrng.Contains("Recharging of EGP") Then
 
 
-                ' The first case-sensitive "To" is used. The 12-character window is trimmed and
+                ' The first "To", in any case, is used. The 12-character window is trimmed and
                 ' then normalised by GetRightTelNum.
-                epos = msgSrng.IndexOf("To")
+                epos = msgSrng.IndexOf("To", System.StringComparison.OrdinalIgnoreCase)
                 Dim eenum As String = msgSrng.Substring(epos + 2, 12).Trim
                 epos = msgSrng.IndexOf("of EGP")
                 ' The amount must be a separate token within these 6 characters.
@@ -469,7 +481,7 @@ Partial Public Class frmCharge
                     epos = msgSrng.IndexOf("لشحن")
                     Dim em As Double = GetNumberFromString(msgSrng.Substring(epos + 4, 7).Trim(Chr(34)))
 
-                    If eenum.Length >= 11 Then
+                    If eenum.Length >= 11 AndAlso msgSrng.Contains("للرقم") Then
 
                         AddSmsRep(eenum, msgSentT, msgSrng, em, 1, msgSentD)
                         Return True
@@ -494,7 +506,7 @@ Partial Public Class frmCharge
                     End If
 
                     If eenum.Length >= 11 Then
-                        AddSmsRep(eenum, msgSentT, msgSrng, em, 1, msgSentD)
+                        If msgSrng.Contains("للرقم ") Then AddSmsRep(eenum, msgSentT, msgSrng, em, 1, msgSentD)
 
                         Return True
                     End If
@@ -537,7 +549,7 @@ Partial Public Class frmCharge
 
                     Return True
 
-                ElseIf msgSrng.Contains("لا يمكن تنفيذ طبلك في هذا الوقت") Then
+                ElseIf msgSrng.Contains("لا يمكن تنفيذ طلبك في هذا الوقت") Then
 
                     txtInfo.Text = msgSrng & vbNewLine & txtInfo.Text
                     lblSmsCE.Text = Val(lblSmsCE.Text) + 1
@@ -661,6 +673,7 @@ Partial Public Class frmCharge
                 lngth = nxt - cpgr
             End If
             eui = eui + 1
+            If eui > Msgstr.GetUpperBound(0) Then ReDim Preserve Msgstr(eui)
             Msgstr(eui) = tempstr1.Substring(cpgr, lngth).Trim(Chr(13)).Trim
             If nxt = -1 Then GoTo 1
             cpgr = nxt

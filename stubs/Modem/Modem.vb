@@ -25,8 +25,7 @@
 ' with any non-ASCII character as UCS-2 hex (uppercase). Every incoming SMS, from the inbox or
 ' from the carrier after a transfer, goes to the SIM store "SM" (30 slots, lowest free index
 ' first): all three screens read SM by default (Mobinil and Etisalat with AT+CMGR, Vodafone with
-' AT+CMGL), while "ME" (100 slots) is read only when the screen's "read ME" box is ticked, and
-' never successfully for Mobinil.
+' AT+CMGL), while "ME" (100 slots) is read only when the screen's "read ME" box is ticked.
 '
 ' USSD replies are worked out from the decoded request (Mobinil and Etisalat send GSM 7-bit packed
 ' hex, Vodafone plain text). English answers are sent packed (dcs 15), Arabic ones as UCS-2 hex
