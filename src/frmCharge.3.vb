@@ -84,10 +84,12 @@ Partial Public Class frmCharge
             msgSrng = ""
 
             SPM.WriteLine("AT+CMGR=" & i.ToString & vbCr)
+            msgInd = ""
             For msgSrrt = 0 To 30
                 Threading.Thread.Sleep(300)
-                msgInd = SPM.ReadExisting()
-                If msgInd.Contains("+CMGR:") Then
+                msgInd &= SPM.ReadExisting()
+                If msgInd.Contains("+CMGR:") AndAlso msgInd.Contains(vbCrLf & vbCrLf & "OK") Then
+                    If XCM2 > ChatWind.GetUpperBound(0) Then ReDim Preserve ChatWind(XCM2)
                     ChatWind(XCM2) = i
                     XCM2 = XCM2 + 1
                     Exit For
@@ -97,7 +99,7 @@ Partial Public Class frmCharge
                 End If
                 Application.DoEvents()
             Next
-            If msgSrrt >= 30 Then
+            If msgSrrt > 30 Then
                 Exit For
             End If
 
@@ -158,7 +160,7 @@ Partial Public Class frmCharge
                     End If
 
                 ElseIf msgSrng.Contains("Recharging of EGP") Then 'Recharging of EGP 20 to ... done successfully.  Your new balance is EGP 154
-                    indOf = msgSrng.IndexOf("To")
+                    indOf = msgSrng.IndexOf("To", System.StringComparison.OrdinalIgnoreCase)
                     numCS = msgSrng.Substring(indOf + 2, 12).Trim
                     indOf = msgSrng.IndexOf("of EGP")
                     payBalance = GetNumberFromString(msgSrng.Substring(indOf + 6, 6).Trim(Chr(34)))
@@ -231,7 +233,7 @@ Partial Public Class frmCharge
                     numCS = msgSrng.Substring(indOf + 6, 11).Trim
                     indOf = msgSrng.IndexOf("لشحن")
                     payBalance = GetNumberFromString(msgSrng.Substring(indOf + 4, 7).Trim(Chr(34)))
-                    If numCS.Length >= 11 Then
+                    If numCS.Length >= 11 AndAlso msgSrng.Contains("للرقم") Then
                         AddSmsRep(numCS, msgSentT, msgSrng, payBalance, 1, msgSentD)
                         Continue For
                     End If
@@ -248,7 +250,7 @@ Partial Public Class frmCharge
                         lblBalanceM.Text = newBalance
                     End If
                     If numCS.Length >= 11 Then
-                        AddSmsRep(numCS, msgSentT, msgSrng, payBalance, 1, msgSentD)
+                        If msgSrng.Contains("للرقم ") Then AddSmsRep(numCS, msgSentT, msgSrng, payBalance, 1, msgSentD)
                         Continue For
                     End If
                 End If
@@ -272,7 +274,7 @@ Partial Public Class frmCharge
                     lblSmsCE.Text = Val(lblSmsCE.Text) + 1
                     AddSmsRep("000000", msgSentT, msgSrng, 0, 0, msgSentD)
 
-                ElseIf msgSrng.Contains("لا يمكن تنفيذ طبلك في هذا الوقت") Then 'لا يمكن تنفيذ طلبك في هذا الوقت يرجي تلبية طلبك بعد مرور دقيقة او اثنين
+                ElseIf msgSrng.Contains("لا يمكن تنفيذ طلبك في هذا الوقت") Then 'لا يمكن تنفيذ طلبك في هذا الوقت يرجي تلبية طلبك بعد مرور دقيقة او اثنين
                     txtInfo.Text = msgSrng & vbCrLf & txtInfo.Text
                     lblSmsCE.Text = Val(lblSmsCE.Text) + 1
                     AddSmsRep("000000", msgSentT, msgSrng, 0, 0, msgSentD)
