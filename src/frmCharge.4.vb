@@ -38,18 +38,19 @@ Partial Public Class frmCharge
 
 
             SPM.WriteLine("AT+CMGR=" + x.ToString + vbCr)
+            Rdr = ""
 
             For i = 0 To 30
 
                 Thread.Sleep(300)
 
-                Rdr = SPM.ReadExisting
+                Rdr &= SPM.ReadExisting
 
                 If Rdr.Contains("+CMTI: ""ME"",") Then
                     chkReadME.Checked = True
                 End If
 
-                If Rdr.Contains("+CMGR:") Then
+                If Rdr.Contains("+CMGR:") AndAlso Rdr.Contains(vbCrLf & vbCrLf & "OK") Then
                     IndexArr.SetValue(x, IndexArrCount)
                     IndexArrCount += 1
                     Exit For
@@ -135,7 +136,7 @@ Partial Public Class frmCharge
                 End If
 
                 If msgSrng.Contains("Recharging of EGP") Then
-                    pp = msgSrng.IndexOf("To")
+                    pp = msgSrng.IndexOf("To", System.StringComparison.OrdinalIgnoreCase)
                     msgN = msgSrng.Substring(pp + 2, 12).Trim
                     pp = msgSrng.IndexOf("of EGP")
                     number = GetNumberFromString(msgSrng.Substring(pp + 6, 6).Trim(""""))
@@ -240,7 +241,7 @@ Partial Public Class frmCharge
                     pp = msgSrng.IndexOf("لشحن")
                     number = GetNumberFromString(msgSrng.Substring(pp + 4, 7).Trim(""""))
 
-                    If msgN.Length >= 11 Then
+                    If msgN.Length >= 11 AndAlso msgSrng.Contains("للرقم") Then
                         AddSmsRep(msgN, msgSentT, msgSrng, number, TransType.eCharge, msgSentD)
 
                         GoTo NextMsg
@@ -260,7 +261,7 @@ Partial Public Class frmCharge
                     End If
 
                     If msgN.Length >= 11 Then
-                        AddSmsRep(msgN, msgSentT, msgSrng, number, TransType.eCharge, msgSentD)
+                        If msgSrng.Contains("للرقم ") Then AddSmsRep(msgN, msgSentT, msgSrng, number, TransType.eCharge, msgSentD)
 
                         GoTo NextMsg
                     End If
@@ -301,7 +302,7 @@ Partial Public Class frmCharge
                 End If
 
 
-                If msgSrng.Contains("لا يمكن تنفيذ طبلك في هذا الوقت") Then
+                If msgSrng.Contains("لا يمكن تنفيذ طلبك في هذا الوقت") Then
                     txtInfo.Text = msgSrng + vbCrLf + txtInfo.Text
                     lblSmsCE.Text = Val(lblSmsCE.Text) + 1
                     AddSmsRep("000000", msgSentT, msgSrng, 0, TransType.e0_NA, msgSentD)
@@ -396,13 +397,6 @@ NextMsg:
             Dim s As String = dt.Substring(0, pp)
             msgIndex = CInt(Val(s.Trim))
 
-            SPV.WriteLine("AT+CMGD=" & msgIndex.ToString & vbCr)
-
-            Thread.Sleep(100)
-
-            Dim Rdr As String
-            Rdr = SPV.ReadExisting
-
             dt = dt.Substring(pp + 1, dt.Length - pp - 1)
             pp = dt.IndexOf(",")
             msgStat = dt.Substring(0, pp).Trim("""").Trim
@@ -430,6 +424,13 @@ NextMsg:
             If pp >= 0 Then
                 msgSrng = msgSrng.Substring(0, pp).Trim("""").Trim.Trim("""").Trim(vbCr).Trim
             End If
+            If Err.Number <> 0 Then Return False
+            SPV.WriteLine("AT+CMGD=" & msgIndex.ToString & vbCr)
+
+            Thread.Sleep(100)
+
+            Dim Rdr As String
+            Rdr = SPV.ReadExisting
 
 
             If msgSrng.Contains("0627064806340643002006390644064900200627064406270646062A064706270621002000300020064A0631062C06490020062706440634062D0646002E") Then
@@ -472,7 +473,6 @@ NextMsg:
 
                 If msgN.Length >= 11 Then
                     AddSmsRep(msgN, msgSentT, msgSrng, number, TransType.eTransfare, msgSentD)
-                    lblSmsC.Text = Val(lblSmsC.Text) + 1
                 End If
 
 
@@ -600,6 +600,7 @@ NextMsg:
 
             msgCount += 1
 
+            If msgCount > msgIC.GetUpperBound(0) Then ReDim Preserve msgIC(msgCount)
             msgIC(msgCount) = Rdr.Substring(mi, me2).Trim(vbCr).Trim
 
 
@@ -676,6 +677,7 @@ NextMsg:
 
             msgCount += 1
 
+            If msgCount > msgIC.GetUpperBound(0) Then ReDim Preserve msgIC(msgCount)
             msgIC(msgCount) = Rdr.Substring(mi, me2).Trim(vbCr).Trim
 
 
