@@ -17,9 +17,6 @@ Partial Public Class frmCharge
             MsgI = SmsContent.IndexOf(",")
             Dim str As String = SmsContent.Substring(0, MsgI)
             msgIndex = Val(str.Trim)
-            SPE.WriteLine("AT+CMGD=" & msgIndex.ToString & vbCr)
-            System.Threading.Thread.Sleep(100)
-            Str = SPE.ReadExisting()
             SmsContent = SmsContent.Substring(MsgI + 1, SmsContent.Length - MsgI - 1)
             MsgI = SmsContent.IndexOf(",")
             msgStat = SmsContent.Substring(0, MsgI).Trim(Chr(34)).Trim
@@ -39,6 +36,10 @@ Partial Public Class frmCharge
             If MsgI >= 0 Then
                 msgSrng = msgSrng.Substring(0, MsgI).Trim(Chr(34)).Trim.Trim(Chr(34)).Trim(vbCr).Trim
             End If
+            If Err.Number <> 0 Then Return False
+            SPE.WriteLine("AT+CMGD=" & msgIndex.ToString & vbCr)
+            System.Threading.Thread.Sleep(100)
+            Str = SPE.ReadExisting()
             If msgSrng.Contains("You have recharged") Then
                 Dim Mob, MobF As String
                 Dim Bal As Double
@@ -46,14 +47,13 @@ Partial Public Class frmCharge
                 MsgI = msgSrng.IndexOf("EGP to 2")
                 MobF = msgSrng.Substring(MsgI + 8, 11).Trim
                 MsgI = msgSrng.IndexOf("Balance ")
-                Bal = GetNumberFromString(msgSrng.Substring(MsgI + 8, 10).Trim)
+                Bal = GetNumberFromString(msgSrng.Substring(MsgI + 8, Math.Min(10, msgSrng.Length - MsgI - 8)).Trim)
                 If Val(lblBalanceE.Text) > Bal Or Val(lblBalanceE.Text) <= 0 Then lblBalanceE.Text = Bal
                 'rechargeed
                 MsgI = msgSrng.IndexOf("recharged")
                 Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 9, 8).Trim)
-                If MobF.Length >= 11 Then
+                If Len(MobF) >= 11 Then
                     AddSmsRep(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
-                    lblSmsC.Text = Val(lblSmsC.Text) + 1
                 End If
                 Return True
             ElseIf msgSrng.Contains("You have successfully transfered") Then
@@ -63,14 +63,13 @@ Partial Public Class frmCharge
                 MsgI = msgSrng.IndexOf("EGP to 2")
                 MobF = msgSrng.Substring(MsgI + 8, 11).Trim
                 MsgI = msgSrng.IndexOf("Balance ")
-                Bal = GetNumberFromString(msgSrng.Substring(MsgI + 8, 10).Trim)
+                Bal = GetNumberFromString(msgSrng.Substring(MsgI + 8, Math.Min(10, msgSrng.Length - MsgI - 8)).Trim)
                 If Val(lblBalanceE.Text) > Bal Or Val(lblBalanceE.Text) <= 0 Then lblBalanceE.Text = Bal
                 'transfered
                 MsgI = msgSrng.IndexOf("transfered")
                 Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 10, 8).Trim(Chr(34)))
-                If MobF.Length >= 11 Then
+                If Len(MobF) >= 11 Then
                     AddSmsRep(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
-                    lblSmsC.Text = Val(lblSmsC.Text) + 1
                 End If
                 Return True
             ElseIf msgSrng.Contains("You have successfully received") Then
@@ -82,7 +81,7 @@ Partial Public Class frmCharge
                 'received
                 MsgI = msgSrng.IndexOf("received ")
                 Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 9, 8).Trim(Chr(34)))
-                If MobF.Length >= 10 Then AddImpSms(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
+                If Len(MobF) >= 10 Then AddImpSms(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
                 Return True
             ElseIf msgSrng.Contains("Recharge failed") Then
                 lblSmsCE.Text = Val(lblSmsCE.Text) + 1
@@ -99,16 +98,15 @@ Partial Public Class frmCharge
                 Dim Bal As Double
                 Dim Transfered As Double
                 MsgI = msgSrng.IndexOf("الى ")
-                MobF = msgSrng.Substring(MsgI + 4, 11).Trim
+                MobF = msgSrng.Substring(MsgI + 5, 11).Trim
                 MsgI = msgSrng.IndexOf("رصيدك ")
                 Bal = GetNumberFromString(msgSrng.Substring(MsgI + 6, 10).Trim)
                 If Val(lblBalanceE.Text) > Bal Or Val(lblBalanceE.Text) <= 0 Then lblBalanceE.Text = Bal
                 'rechargeed
                 MsgI = msgSrng.IndexOf("تم تحويل")
                 Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 8, 8).Trim)
-                If MobF.Length >= 11 Then
+                If Len(MobF) >= 11 Then
                     AddSmsRep(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
-                    lblSmsC.Text = Val(lblSmsC.Text) + 1
                 End If
             ElseIf msgSrng.Contains("فشلت") Then
                 txtInfo.Text = msgSrng & vbCrLf & txtInfo.Text
@@ -162,11 +160,11 @@ Partial Public Class frmCharge
                 MsgLen = iNext - i
             End If
             MsgCnt = MsgCnt + 1
+            If MsgCnt > MsgChr.GetUpperBound(0) Then ReDim Preserve MsgChr(MsgCnt)
             MsgChr(MsgCnt) = str.Substring(i, MsgLen).Trim(vbCr).Trim
             If iNext = -1 Then Exit Do
             i = iNext
         Loop
-        lblSmsC.Text = Val(lblSmsC.Text) + MsgCnt + 1
         If MsgCnt >= 0 Then
             Dim y As Integer
             For y = 0 To MsgCnt
@@ -230,10 +228,12 @@ Partial Public Class frmCharge
             msgSentT = ""
             msgSrng = ""
             SPE.WriteLine("AT+CMGR=" & Cnt.ToString & vbCr)
+            Str = ""
             For Ind = 0 To 30
                 System.Threading.Thread.Sleep(300)
-                Str = SPE.ReadExisting()
-                If Str.Contains("+CMGR:") Then
+                Str &= SPE.ReadExisting()
+                If Str.Contains("+CMGR:") AndAlso Str.Contains(vbCrLf & vbCrLf & "OK") Then
+                    If DelCnt > DelIndex.GetUpperBound(0) Then ReDim Preserve DelIndex(DelCnt)
                     DelIndex(DelCnt) = Cnt
                     DelCnt = DelCnt + 1
                     Exit For
@@ -274,14 +274,13 @@ Partial Public Class frmCharge
                         MsgI = msgSrng.IndexOf("EGP to 2")
                         MobF = msgSrng.Substring(MsgI + 8, 11).Trim
                         MsgI = msgSrng.IndexOf("Balance ")
-                        Bal = GetNumberFromString(msgSrng.Substring(MsgI + 8, 10).Trim)
+                        Bal = GetNumberFromString(msgSrng.Substring(MsgI + 8, Math.Min(10, msgSrng.Length - MsgI - 8)).Trim)
                         If Val(lblBalanceE.Text) > Bal Or Val(lblBalanceE.Text) <= 0 Then lblBalanceE.Text = Bal
                         'rechargeed
                         MsgI = msgSrng.IndexOf("recharged")
                         Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 9, 8).Trim(Chr(34)))
-                        If MobF.Length >= 11 Then
+                        If Len(MobF) >= 11 Then
                             AddSmsRep(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
-                            lblSmsC.Text = Val(lblSmsC.Text) + 1
                         End If
                     ElseIf msgSrng.Contains("You have successfully transfered") Then
                         Dim Mob, MobF As String
@@ -290,14 +289,13 @@ Partial Public Class frmCharge
                         MsgI = msgSrng.IndexOf("EGP to 2")
                         MobF = msgSrng.Substring(MsgI + 8, 11).Trim
                         MsgI = msgSrng.IndexOf("Balance ")
-                        Bal = GetNumberFromString(msgSrng.Substring(MsgI + 8, 10).Trim)
+                        Bal = GetNumberFromString(msgSrng.Substring(MsgI + 8, Math.Min(10, msgSrng.Length - MsgI - 8)).Trim)
                         If Val(lblBalanceE.Text) > Bal Or Val(lblBalanceE.Text) <= 0 Then lblBalanceE.Text = Bal
                         'transfered
                         MsgI = msgSrng.IndexOf("transfered")
                         Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 10, 8).Trim(Chr(34)))
-                        If MobF.Length >= 11 Then
+                        If Len(MobF) >= 11 Then
                             AddSmsRep(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
-                            lblSmsC.Text = Val(lblSmsC.Text) + 1
                         End If
                     ElseIf msgSrng.Contains("You have successfully received") Then
                         Dim Mob, MobF As String
@@ -308,7 +306,7 @@ Partial Public Class frmCharge
                         'received
                         MsgI = msgSrng.IndexOf("received ")
                         Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 9, 8).Trim(Chr(34)))
-                        If MobF.Length >= 10 Then AddImpSms(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
+                        If Len(MobF) >= 10 Then AddImpSms(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
                     ElseIf msgSrng.Contains("Recharge failed") Then
                         lblSmsCE.Text = Val(lblSmsCE.Text) + 1
                         txtInfo.Text = msgSrng & vbCrLf & txtInfo.Text
@@ -330,9 +328,8 @@ Partial Public Class frmCharge
                             'rechargeed
                             MsgI = msgSrng.IndexOf("تم تحويل")
                             Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 8, 8).Trim(Chr(34)))
-                            If MobF.Length >= 11 Then
+                            If Len(MobF) >= 11 Then
                                 AddSmsRep(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
-                                lblSmsC.Text = Val(lblSmsC.Text) + 1
                             End If
                         ElseIf msgSrng.Contains("تم شحن") Then
                             Dim Mob, MobF As String
@@ -346,9 +343,8 @@ Partial Public Class frmCharge
                             'rechargeed
                             MsgI = msgSrng.IndexOf("تم شحن")
                             Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 6, 8).Trim)
-                            If MobF.Length >= 11 Then
+                            If Len(MobF) >= 11 Then
                                 AddSmsRep(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
-                                lblSmsC.Text = Val(lblSmsC.Text) + 1
                             End If
                         ElseIf msgSrng.Contains("فشلت") Then
                             txtInfo.Text = msgSrng & vbCrLf & txtInfo.Text
@@ -410,13 +406,14 @@ Partial Public Class frmCharge
             msgSentT = ""
             msgSrng = ""
             SPE.WriteLine("AT+CMGR=" & Ind.ToString & vbCr)
+            Str = ""
             For i = 0 To 30
                 System.Threading.Thread.Sleep(300)
-                Str = SPE.ReadExisting()
+                Str &= SPE.ReadExisting()
                 If Str.Contains("+CMTI: ""ME"",") Then
                     chkReadME.Checked = True
                 End If
-                If Str.Contains("+CMGR:") Then
+                If Str.Contains("+CMGR:") AndAlso Str.Contains(vbCrLf & vbCrLf & "OK") Then
                     DelIndex(DelCnt) = Ind
                     DelCnt = DelCnt + 1
                     Exit For
@@ -457,14 +454,13 @@ Partial Public Class frmCharge
                         MsgI = msgSrng.IndexOf("EGP to 2")
                         MobF = msgSrng.Substring(MsgI + 8, 11).Trim
                         MsgI = msgSrng.IndexOf("Balance ")
-                        Bal = GetNumberFromString(msgSrng.Substring(MsgI + 8, 10).Trim(Chr(34)))
+                        Bal = GetNumberFromString(msgSrng.Substring(MsgI + 8, Math.Min(10, msgSrng.Length - MsgI - 8)).Trim(Chr(34)))
                         If Val(lblBalanceE.Text) > Bal Or Val(lblBalanceE.Text) <= 0 Then lblBalanceE.Text = Bal
                         'rechargeed
                         MsgI = msgSrng.IndexOf("recharged")
                         Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 9, 8).Trim(Chr(34)))
-                        If MobF.Length >= 11 Then
+                        If Len(MobF) >= 11 Then
                             AddSmsRep(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
-                            lblSmsC.Text = Val(lblSmsC.Text) + 1
                         End If
                     ElseIf msgSrng.Contains("You have successfully transfered") Then
                         Dim Mob, MobF As String
@@ -473,14 +469,13 @@ Partial Public Class frmCharge
                         MsgI = msgSrng.IndexOf("EGP to 2")
                         MobF = msgSrng.Substring(MsgI + 8, 11).Trim
                         MsgI = msgSrng.IndexOf("Balance ")
-                        Bal = GetNumberFromString(msgSrng.Substring(MsgI + 8, 10).Trim)
+                        Bal = GetNumberFromString(msgSrng.Substring(MsgI + 8, Math.Min(10, msgSrng.Length - MsgI - 8)).Trim)
                         If Val(lblBalanceE.Text) > Bal Or Val(lblBalanceE.Text) <= 0 Then lblBalanceE.Text = Bal
                         'transfered
                         MsgI = msgSrng.IndexOf("transfered")
                         Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 10, 8).Trim(Chr(34)))
-                        If MobF.Length >= 11 Then
+                        If Len(MobF) >= 11 Then
                             AddSmsRep(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
-                            lblSmsC.Text = Val(lblSmsC.Text) + 1
                         End If
                     ElseIf msgSrng.Contains("You have successfully received") Then
                         Dim Mob, MobF As String
@@ -491,7 +486,7 @@ Partial Public Class frmCharge
                         'received
                         MsgI = msgSrng.IndexOf("received ")
                         Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 9, 8).Trim(Chr(34)))
-                        If MobF.Length >= 10 Then AddImpSms(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
+                        If Len(MobF) >= 10 Then AddImpSms(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
                     ElseIf msgSrng.Contains("Recharge failed") Then
                         lblSmsCE.Text = Val(lblSmsCE.Text) + 1
                         txtInfo.Text = msgSrng & vbCrLf & txtInfo.Text
@@ -513,9 +508,8 @@ Partial Public Class frmCharge
                             'rechargeed
                             MsgI = msgSrng.IndexOf("تم تحويل")
                             Transfered = GetNumberFromString(msgSrng.Substring(MsgI + 8, 8).Trim(Chr(34)))
-                            If MobF.Length >= 11 Then
+                            If Len(MobF) >= 11 Then
                                 AddSmsRep(MobF, msgSentT, msgSrng, Transfered, 3, msgSentD)
-                                lblSmsC.Text = Val(lblSmsC.Text) + 1
                             End If
                         ElseIf msgSrng.Contains("فشلت") Then
                             txtInfo.Text = msgSrng & vbCrLf & txtInfo.Text
