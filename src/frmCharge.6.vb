@@ -78,14 +78,14 @@ Partial Public Class frmCharge
                 str_all = "AT+CUSD=1,""31"",15"
                 SPM.WriteLine(str_all & vbCr)
                 Thread.Sleep(500)
-            ElseIf (Str_REC.Contains("+CUSD:2")) Or (Str_REC.Contains("+CUSD:4")) Then
+            ElseIf (Str_REC.Contains("+CUSD:2")) Or (Str_REC.Contains("+CUSD:4")) Or (Str_REC.Contains("+CUSD: 2")) Or (Str_REC.Contains("+CUSD: 4")) Then
                 txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" & vbCrLf & txtInfo.Text
                 Return "ERROR"
             ElseIf (Str_REC.Contains("+CUSD: 5,")) And (Str_REC.Contains("0031003A00200644")) Then
                 str_all = "AT+CUSD=1,""31"",15"
                 SPM.WriteLine(str_all & vbCr)
                 Thread.Sleep(500)
-            ElseIf (Str_REC.Contains("+CUSD: 0,")) Or (Str_REC.Contains("+CUSD:5")) Then
+            ElseIf (Str_REC.Contains("+CUSD: 0,")) Or (Str_REC.Contains("+CUSD:5")) Or (Str_REC.Contains("+CUSD: 5,")) Then
                 ' Known final replies are first matched on fixed fragments of the raw encoded
                 ' text, before anything is decoded.
                 If Str_REC.Contains("062A06450020062A06460641064A06") Then
@@ -121,7 +121,7 @@ Partial Public Class frmCharge
 
                 ' Decoded text is checked in this order. Anything unmatched still returns "ERROR",
                 ' with the decoded text left in lblInfoRet.
-                If Sss1.Contains(" is being processed") Then
+                If Sss1 IsNot Nothing AndAlso Sss1.Contains(" is being processed") Then
                     lblInfoRet.Text = "تم تنفيذ طلبكم"
                     Return "OK"
                 ElseIf Sss1.Contains("error occurred while processing") Then
@@ -205,7 +205,7 @@ Partial Public Class frmCharge
                 txtInfo.Text = Str_REC & vbCrLf & txtInfo.Text
             End If
 
-            If Str_REC.Contains("+CUSD:2") Or Str_REC.Contains("+CUSD:4") Then
+            If Str_REC.Contains("+CUSD:2") Or Str_REC.Contains("+CUSD:4") Or Str_REC.Contains("+CUSD: 2") Or Str_REC.Contains("+CUSD: 4") Then
                 txtInfo.Text = "خطء فى الاتصال وجارى تغيير نظام الشبكة" & vbCrLf & txtInfo.Text
                 ' On a terminated or unsupported USSD session, the modem is reconfigured with
                 ' AT^SYSCFG before failure is reported. The transfer itself is not resent here.
@@ -215,7 +215,7 @@ Partial Public Class frmCharge
                 txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" & vbCrLf & txtInfo.Text
                 Return "ERROR"
 
-            ElseIf (Str_REC.Contains("+CUSD: 0,")) Or (Str_REC.Contains("+CUSD:5")) Then
+            ElseIf (Str_REC.Contains("+CUSD: 0,")) Or (Str_REC.Contains("+CUSD:5")) Or (Str_REC.Contains("+CUSD: 5,")) Then
                 If Str_REC.Contains("D9775D0E9297E3F5F29C0E4ACF41E272DA7") Then
                     lblInfoRet.Text = "Your request is being processed"
                     Return "OK"
@@ -345,7 +345,7 @@ Partial Public Class frmCharge
 
                 Dim Sss1 As String = System.Text.Encoding.BigEndianUnicode.GetString(bytes)
                 lblInfoRet.Text = Sss1
-                If Sss1.Contains("تمت العملية بنجاح") Then
+                If Sss1 IsNot Nothing AndAlso Sss1.Contains("تمت العملية بنجاح") Then
                     Return "OK"
                 ElseIf Sss1.Contains("Insufficient credit") Then
                     txtInfo.Text = "لا يوجد رصيد كافى لتنفيذ العملية" & vbCrLf & txtInfo.Text
@@ -373,7 +373,7 @@ Partial Public Class frmCharge
     ''' </summary>
     Private Function chargeThisEtislatwholesale(ByVal EEnum As String, ByVal EEmony As Double) As String
         On Error Resume Next
-        If (Not EEnum.Trim.Length = 11) Or (publicdic.ChargePassM.Length < 3) Then
+        If (Not EEnum.Trim.Length = 11) Or (publicdic.ChargePassE.Length < 3) Then
             Return "ERROR"
         End If
 
@@ -448,14 +448,14 @@ Partial Public Class frmCharge
                 str_all = "AT+CUSD=1,""31"",15"
                 SPE.WriteLine(str_all & vbCr)
                 Thread.Sleep(500)
-            ElseIf (Str_REC.Contains("+CUSD:2")) Or (Str_REC.Contains("+CUSD:4")) Then
+            ElseIf (Str_REC.Contains("+CUSD:2")) Or (Str_REC.Contains("+CUSD:4")) Or (Str_REC.Contains("+CUSD: 2")) Or (Str_REC.Contains("+CUSD: 4")) Then
                 txtInfo.Text = "خطء فى الاتصال وجارى تغيير نظام الشبكة" & vbCrLf & txtInfo.Text
                 SPE.WriteLine("AT^SYSCFG=13,1,3FFFFFFF,2,4" & vbCr)
 
                 Thread.Sleep(300)
                 txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" & vbCrLf & txtInfo.Text
                 Return "ERROR"
-            ElseIf (Str_REC.Contains("+CUSD: 0,")) Or (Str_REC.Contains("+CUSD:5")) Then
+            ElseIf (Str_REC.Contains("+CUSD: 0,")) Or (Str_REC.Contains("+CUSD:5")) Or (Str_REC.Contains("+CUSD: 5,")) Then
 
                 Dim ccode As Integer
                 If Str_REC.Contains("+CUSD: 0,") Then
@@ -547,8 +547,8 @@ Partial Public Class frmCharge
 
         Do
             Thread.Sleep(400)
-            ' Keeps answering with the number for as long as each read holds "+CUSD: 1". TryCount
-            ' does not advance inside this loop.
+            ' Keeps answering with the number for as long as each read holds "+CUSD: 1". Each
+            ' answer advances TryCount, so the outer limit also ends this loop.
             Do
                 Str_REC = SPV.ReadExisting
                 If Str_REC.Contains("+CMTI: ""ME"",") Then
@@ -563,11 +563,12 @@ Partial Public Class frmCharge
                     SPV.WriteLine(str_all & vbCr)
 
                     Thread.Sleep(1000)
+                    TryCount += 1
                 Else
                     Exit Do
                 End If
 
-            Loop
+            Loop Until TryCount > 40
 
             ' Only "+CUSD: 0" is parsed here. Other final forms except 2 and 4 fall through to the
             ' next poll.
@@ -591,7 +592,7 @@ Partial Public Class frmCharge
                     Return "ERROR"
                 End If
 
-            ElseIf (Str_REC.Contains("+CUSD:2")) Or (Str_REC.Contains("+CUSD:4")) Then
+            ElseIf (Str_REC.Contains("+CUSD:2")) Or (Str_REC.Contains("+CUSD:4")) Or (Str_REC.Contains("+CUSD: 2")) Or (Str_REC.Contains("+CUSD: 4")) Then
                 txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" & vbCrLf & txtInfo.Text
                 Return "ERROR"
             End If
@@ -648,11 +649,12 @@ Partial Public Class frmCharge
                     SPV.WriteLine(str_all & vbCr)
 
                     Thread.Sleep(1000)
+                    TryCount += 1
                 Else
                     Exit Do
                 End If
 
-            Loop
+            Loop Until TryCount > 40
 
             If Str_REC.Contains("+CUSD: 0,") Then
                 Dim ccode As Integer
@@ -674,7 +676,7 @@ Partial Public Class frmCharge
                     Return "ERROR"
                 End If
 
-            ElseIf (Str_REC.Contains("+CUSD:2")) Or (Str_REC.Contains("+CUSD:4")) Then
+            ElseIf (Str_REC.Contains("+CUSD:2")) Or (Str_REC.Contains("+CUSD:4")) Or (Str_REC.Contains("+CUSD: 2")) Or (Str_REC.Contains("+CUSD: 4")) Then
                 txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" & vbCrLf & txtInfo.Text
                 Return "ERROR"
             End If
