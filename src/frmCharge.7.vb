@@ -2,6 +2,7 @@ Imports System.Management
 Imports System.Net.IPAddress
 Imports System.Net.Dns
 Imports System.DateTime
+Imports System.Globalization
 
 Partial Public Class frmCharge
     Inherits System.Windows.Forms.Form
@@ -16,6 +17,13 @@ Partial Public Class frmCharge
             Return ""
         End If
         Return value.Replace("'", "''")
+    End Function
+
+    ''' <summary>
+    ''' Writes a date in month-first form for a #...# literal, whatever the current culture.
+    ''' </summary>
+    Private Shared Function SqlDate(ByVal value As Date) As String
+        Return value.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture)
     End Function
 
     ''' <summary>
@@ -113,9 +121,9 @@ Partial Public Class frmCharge
         If econtype.Trim.Length > 2 Then
             ' The queued row is deleted before the modem call and then written to exactly one of
             ' FaultDone or chargedone, so a request that gets this far leaves okconfnums. The
-            ' delete matches on etel, so it removes every queued row with this number, while only
-            ' the first row read is charged and recorded.
-            objDataSHN.DatabaseCommand("Delete From okconfnums WHERE etel = '" & SqlText(eePass) & "'")
+            ' delete matches on the number and KID of the row read, so queued rows with another
+            ' KID stay for a later charge.
+            objDataSHN.DatabaseCommand("Delete From okconfnums WHERE etel = '" & SqlText(eePass) & "' And kid = " & Val(KID))
             z = ChargeTONumber(Kcode, eTel, eMony, Val(etype))
             AddChrgRep(eTel, eName, Val(eMony), Val(Kcode))
         Else
@@ -135,20 +143,21 @@ Partial Public Class frmCharge
             ' Val of a blank label is 0, so the first failure shows 1.
             lblC01E.Text = Val(lblC01E.Text) + 1
             ' Dates go between # signs as date literals, while text fields are quoted. rtime
-            ' receives Today as quoted text, and rdate receives the same date as a literal. rsms
-            ' takes lblInfoRet.Text, which was cleared at the start of this row.
-            objDataSHN.DatabaseCommand("Insert Into FaultDone (ecode,ename,etel,emony,etime,edate,Kcode,enum,rtime,rdate,etype,rsms,sheeft,euser,KID) Values (" & _
+            ' receives the time of day as quoted text, and rdate receives today's date as a
+            ' literal. rsms takes lblInfoRet.Text, which was cleared at the start of this row.
+            objDataSHN.DatabaseCommand("Insert Into FaultDone (ecode,ename,etel,emony,etime,edate,Kcode,enum,rtime,rdate,etype,emonyval,rsms,sheeft,euser,KID) Values (" & _
                    "'" & SqlText(eCode) & "', " & _
                    "'" & SqlText(eName) & "', " & _
                    "'" & SqlText(eTel) & "', " & _
                    " " & Val(eMony) & " , " & _
                    "'" & SqlText(eTime) & "', " & _
-                   "#" & eDate & "#, " & _
+                   "#" & SqlDate(CDate(eDate)) & "#, " & _
                    "'" & SqlText(Kcode) & "', " & _
                    "'" & SqlText([enum]) & "', " & _
-                   "'" & Today & "', " & _
-                   "#" & Date.Today & "#, " & _
+                   "'" & DateAndTime.TimeOfDay & "', " & _
+                   "#" & SqlDate(Date.Today) & "#, " & _
                    " " & Val(etype) & " , " & _
+                   " " & Val(emonyval) & " , " & _
                    " '" & SqlText(lblInfoRet.Text) & "' , " & _
                    " " & publicdic.CurrSheeft & " , " & _
                    " '" & SqlText(publicdic.Usrname) & "' , " & _
@@ -168,11 +177,11 @@ Partial Public Class frmCharge
                                        "'" & SqlText(eTel) & "', " & _
                                        " " & Val(eMony) & " , " & _
                                        "'" & SqlText(eTime) & "', " & _
-                                       "#" & eDate & "#, " & _
+                                       "#" & SqlDate(CDate(eDate)) & "#, " & _
                                        "'" & SqlText(Kcode) & "', " & _
                                        "'" & SqlText([enum]) & "', " & _
-                                       "'" & Today & "', " & _
-                                       "#" & Date.Today & "#, " & _
+                                       "'" & DateAndTime.TimeOfDay & "', " & _
+                                       "#" & SqlDate(Date.Today) & "#, " & _
                                        " " & Val(etype) & " , " & _
                                        " " & Val(emonyval) & " , " & _
                                        " " & publicdic.CurrSheeft & " , " & _
@@ -268,7 +277,7 @@ Partial Public Class frmCharge
                                "'" & SqlText(eTel) & "', " & _
                                " " & Val(eMony) & " , " & _
                                "'" & SqlText(eTime) & "', " & _
-                               "#" & eDate & "#, " & _
+                               "#" & SqlDate(CDate(eDate)) & "#, " & _
                                "'" & SqlText(Kcode) & "', " & _
                                "'" & SqlText([enum]) & "', " & _
                                " " & Val(etype) & " , " & _
@@ -320,7 +329,7 @@ Partial Public Class frmCharge
                                "'" & SqlText(eTel) & "', " & _
                                " " & Val(eMony) & " , " & _
                                "'" & SqlText(eTime) & "', " & _
-                               "#" & eDate & "#, " & _
+                               "#" & SqlDate(CDate(eDate)) & "#, " & _
                                "'" & SqlText(Kcode) & "', " & _
                                "'" & SqlText([enum]) & "', " & _
                                " " & Val(etype) & " , " & _
@@ -333,7 +342,7 @@ Partial Public Class frmCharge
                                        "'" & SqlText(eTel) & "', " & _
                                        " " & Val(eMony) & " , " & _
                                        "'" & SqlText(eTime) & "', " & _
-                                       "#" & eDate & "#, " & _
+                                       "#" & SqlDate(CDate(eDate)) & "#, " & _
                                        "'" & SqlText(Kcode) & "', " & _
                                        "'" & SqlText([enum]) & "', " & _
                                        " " & Val(emonyval) & " , " & _
@@ -385,7 +394,7 @@ Partial Public Class frmCharge
                                    "'" & SqlText(eTel) & "', " & _
                                    " " & Val(eMony) & " , " & _
                                    "'" & SqlText(eTime) & "', " & _
-                                   "#" & eDate & "#, " & _
+                                   "#" & SqlDate(CDate(eDate)) & "#, " & _
                                    "'" & SqlText(Kcode) & "', " & _
                                    "'" & SqlText([enum]) & "', " & _
                                    " " & Val(emonyval) & " , " & _
@@ -397,7 +406,7 @@ Partial Public Class frmCharge
                                        "'" & SqlText(eTel) & "', " & _
                                        " " & Val(eMony) & " , " & _
                                        "'" & SqlText(eTime) & "', " & _
-                                       "#" & eDate & "#, " & _
+                                       "#" & SqlDate(CDate(eDate)) & "#, " & _
                                        "'" & SqlText(Kcode) & "', " & _
                                        "'" & SqlText([enum]) & "', " & _
                                        " " & Val(emonyval) & " , " & _
@@ -449,7 +458,7 @@ Partial Public Class frmCharge
                                    "'" & SqlText(eTel) & "', " & _
                                    " " & Val(eMony) & " , " & _
                                    "'" & SqlText(eTime) & "', " & _
-                                   "#" & eDate & "#, " & _
+                                   "#" & SqlDate(CDate(eDate)) & "#, " & _
                                    "'" & SqlText(Kcode) & "', " & _
                                    "'" & SqlText([enum]) & "', " & _
                                    " " & Val(emonyval) & " , " & _
@@ -504,7 +513,7 @@ Partial Public Class frmCharge
                               "'" & SqlText(eTel) & "', " & _
                               " " & Val(eMony) & " , " & _
                               "'" & SqlText(eTime) & "', " & _
-                              "#" & eDate & "#, " & _
+                              "#" & SqlDate(CDate(eDate)) & "#, " & _
                               "'" & SqlText(Kcode) & "', " & _
                               "'" & SqlText([enum]) & "', " & _
                               " " & Val(emonyval) & " , " & _

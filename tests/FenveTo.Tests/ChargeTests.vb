@@ -88,17 +88,18 @@ Public Class ChargeTests
         Queue("okconfnums", "01101111115", 50, 3, 1, 105)
         Queue("okconfnums", "01101111116", 60, 3, 2, 106)
         Queue("okconfnums", "01201111117", 2000, 2, 1, 107)
+        Queue("okconfnums", "01001111111", 10, 1, 1, 108)
         Dim f = OpenScreen()
         f.btnOKCharge.PerformClick()
-        Check(Query("select * from chargedone").Rows.Count = 6 AndAlso Query("select * from okconfnums").Rows.Count = 0, "six rows charged, none left confirmed")
+        Check(Query("select * from chargedone").Rows.Count = 7 AndAlso Query("select * from okconfnums").Rows.Count = 0, "seven rows charged, two for one number, none left confirmed")
         Check(Query("select * from chargedone where etype = 2 and kcode = '3' and KID = 106").Rows.Count = 1, "Etisalat wholesale booked")
         Dim fault As DataTable = Query("select * from FaultDone where etel = '01201111117'")
         Check(fault.Rows.Count = 1 AndAlso CStr(fault.Rows(0)("rsms")).Contains("لا يكفي") AndAlso f.ErrorNums.RowCount = 1, "over the balance: FaultDone with the reply")
-        Check(Query("select * from incomereps").Rows.Count = 7, "one incomereps row per attempt")
+        Check(Query("select * from incomereps").Rows.Count = 8, "one incomereps row per attempt")
         f.btnCkBalance.PerformClick()
         f.btnValueE.PerformClick()
         f.btnReadSMSs.PerformClick()
-        Check(f.lblBalanceV.Text = "930" AndAlso f.lblBalanceE.Text = "690" AndAlso f.lblBalanceM.Text = "470", "lower balances: " & f.lblBalanceM.Text & "/" & f.lblBalanceV.Text & "/" & f.lblBalanceE.Text)
+        Check(f.lblBalanceV.Text = "930" AndAlso f.lblBalanceE.Text = "690" AndAlso f.lblBalanceM.Text = "460", "lower balances: " & f.lblBalanceM.Text & "/" & f.lblBalanceV.Text & "/" & f.lblBalanceE.Text)
     End Sub
 
     ' A wrong Mobinil PIN: the network's refusal is kept in FaultDone and the run stops.
