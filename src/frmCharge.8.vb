@@ -110,9 +110,9 @@ Partial Public Class frmCharge
         newtable.Columns.Add("رقم الفاتورة")
         newtable.Columns.Add("مسلسل")
         newtable.Columns.Add("رد الشركة")
-        ' Only failures dated today are listed. Date.Today goes into the #...# date literal in the
-        ' current culture's text form.
-        objDataTabletemp = objDataSHN.QueryDatabase("SELECT  * FROM FaultDone where edate = #" & Date.Today & "#")
+        ' Only failures dated today are listed. Date.Today goes into the #...# date literal in
+        ' month/day/year form, independent of the current culture.
+        objDataTabletemp = objDataSHN.QueryDatabase("SELECT  * FROM FaultDone where edate = #" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#")
         If objDataTabletemp.Rows.Count > 0 Then
             For i = 0 To objDataTabletemp.Rows.Count - 1
                 Dim newrow As DataRow = newtable.NewRow
@@ -492,7 +492,7 @@ L0:
                 TryToConnectThisModem(TempStr)
                 ' Stops scanning once all three carriers have a port.
                 If lblM.Text <> "#" And lblE.Text <> "#" And lblV.Text <> "#" Then
-                    Exit Sub
+                    Exit For
                 End If
             End If
             ' Vodafone-branded Huawei sticks list under this name instead of the generic one
@@ -506,10 +506,11 @@ L0:
                 TempStr = TempStr.Replace(" ", "")
                 TryToConnectThisModem(TempStr)
                 If lblM.Text <> "#" And lblE.Text <> "#" And lblV.Text <> "#" Then
-                    Exit Sub
+                    Exit For
                 End If
             End If
         Next
+        manegement.Dispose()
         Application.DoEvents()
         If SP1.IsOpen Then
             SP1.Close()
