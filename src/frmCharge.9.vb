@@ -272,11 +272,17 @@ Partial Public Class frmCharge
 
         ' 16 polls 500 ms apart, on top of the first 500 ms, give the operator about 8.5 seconds
         ' to answer.
+        Dim pending As String = ""
         For balV = 0 To 15
             Threading.Thread.Sleep(500)
-            a = SPV.ReadExisting()
+            a = pending & SPV.ReadExisting()
+            pending = ""
             If a.Contains("+CUSD: 0,") Then
                 pos = a.IndexOf("+CUSD: 0,")
+                If a.IndexOf(",", pos + 9) < 0 Then
+                    pending = a.Substring(pos)
+                    Continue For
+                End If
                 ' "+CUSD: 0," is 9 characters, so pos + 10 also skips the opening quote of the
                 ' payload. The next comma then ends the hex text.
                 a = a.Substring(pos + 10, a.Length - pos - 10).Trim.Trim("o").Trim(vbCrLf).Trim(vbCrLf).Trim
@@ -291,7 +297,7 @@ Partial Public Class frmCharge
 
                 If retuncode.Contains("لا يمكن اتمام طلبكم") Then
                     txtInfo.Text = "الشحن على الطاير متوقف الان" & vbCrLf & txtInfo.Text
-                    Exit Sub
+                    Exit For
                 End If
 
                 If retuncode.Contains("eTopUP:") Then
@@ -370,11 +376,17 @@ Partial Public Class frmCharge
         Dim pos, balE As Integer
 
         ' 41 polls 500 ms apart give this operator about 20 seconds to answer.
+        Dim pending As String = ""
         For balE = 0 To 40
             Threading.Thread.Sleep(500)
-            serverret = SPE.ReadExisting()
+            serverret = pending & SPE.ReadExisting()
+            pending = ""
             If serverret.Contains("+CUSD: 0,") Then
                 pos = serverret.IndexOf("+CUSD: 0,")
+                If serverret.IndexOf(",", pos + 9) < 0 Then
+                    pending = serverret.Substring(pos)
+                    Continue For
+                End If
                 serverret = serverret.Substring(pos + 10, serverret.Length - pos - 10).Trim.Trim("o").Trim(vbCrLf).Trim(vbCrLf).Trim
                 pos = serverret.IndexOf(",")
                 ret = serverret.Substring(0, pos).Trim.Trim(ControlChars.Quote).Trim(",").Trim(ControlChars.Quote)
@@ -384,7 +396,7 @@ Partial Public Class frmCharge
                 If ret.Contains("D5E99438D4819C6F90BC0C67E74166F9BB0D2A4E9B4517") Then
                     txtInfo.Text = "USSDC: No reply from ESME" & vbCrLf & txtInfo.Text
                     lblInfoRet.Text = "USSDC: No reply from ESME"
-                    Exit Sub
+                    Exit For
                 End If
 
                 Dim rr5 As Double
