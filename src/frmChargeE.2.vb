@@ -58,7 +58,7 @@ Partial Public Class frmChargeE
     End Sub
 
     Private Function GetNextCode() As Integer
-        On Error Resume Next
+        On Error GoTo 0
 
         ' Rows are sorted ascending, so the last row holds the highest code. An empty phone book
         ' gives 1.
@@ -158,7 +158,7 @@ Partial Public Class frmChargeE
 
 
     Private Function chkNumberFb4(ByVal eeeR As String) As Boolean
-        On Error Resume Next
+        On Error GoTo 0
         objDataTabletemp = objDataSHN.QueryDatabase("SELECT * FROM phonebook where telnum = '" & Replace(eeeR, "'", "''") & "'")
         ' Returns True and shows the existing owner and code when the number is already stored
         ' under any etype.
@@ -220,7 +220,7 @@ Partial Public Class frmChargeE
         ' The etime column stores the message's own date and time joined by " - ". The edate
         ' column gets today's local date.
         SqlString &= "'" & Replace(Edate, "'", "''") & " - " & Replace(Etime, "'", "''") & "', "
-        SqlString &= "#" & Date.Today & "#, "
+        SqlString &= "#" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, "
         SqlString &= "'" & Replace(smstxt, "'", "''") & "', "
         SqlString &= " " & emony & " , "
         SqlString &= " " & ecompe & " , "
@@ -228,9 +228,10 @@ Partial Public Class frmChargeE
         SqlString &= "'" & Replace(Usrname, "'", "''") & "' , "
         SqlString &= "'" & Replace(EEname, "'", "''") & "' , "
         SqlString &= "'" & Replace(eeTel, "'", "''") & "') "
+        Err.Clear()
         objDataSHN.DatabaseCommand(SqlString)
 
-        lblSmsC.Text = Val(lblSmsC.Text) + 1
+        If Err.Number = 0 Then lblSmsC.Text = Val(lblSmsC.Text) + 1
     End Sub
     Private Sub AddUnKnownSms(ByVal smstxt As String, ByVal ecompe As Int64)
         On Error Resume Next
@@ -254,7 +255,7 @@ Partial Public Class frmChargeE
         SqlString &= "(etime,edate,smstxt,emony,ecomp,sheeft,euser,ename,telnum)"
         SqlString &= "Values ("
         SqlString &= "'" & Replace(Edate, "'", "''") & " - " & Replace(Etime, "'", "''") & "', "
-        SqlString &= "#" & Date.Today & "#, "
+        SqlString &= "#" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, "
         SqlString &= "'" & Replace(smstxt, "'", "''") & "', "
         SqlString &= " " & emony & " , "
         SqlString &= " " & ecompe & " , "
@@ -263,6 +264,7 @@ Partial Public Class frmChargeE
         SqlString &= "'" & Replace(EEname, "'", "''") & "' , "
         SqlString &= "'" & Replace(eeTel, "'", "''") & "') "
         objDataSHN.DatabaseCommand(SqlString)
+        If Err.Number <> 0 Then txtInfo.Text = Err.Description & vbCrLf & txtInfo.Text
 
 
     End Sub
@@ -278,7 +280,7 @@ Partial Public Class frmChargeE
         ' Unlike the sms tables, etime here is the local time of recording, not a time taken from
         ' the message.
         SqlString &= "'" & Etime & "', "
-        SqlString &= "#" & Date.Today & "#, "
+        SqlString &= "#" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, "
         SqlString &= "'" & Replace(smstxt, "'", "''") & "', "
         SqlString &= " " & emony & " , "
         SqlString &= " " & ecompe & " , "
@@ -286,6 +288,7 @@ Partial Public Class frmChargeE
         SqlString &= "'" & Replace(Usrname, "'", "''") & "' , "
         SqlString &= "'" & Replace(eeTel, "'", "''") & "') "
         objDataSHN.DatabaseCommand(SqlString)
+        If Err.Number <> 0 Then txtInfo.Text = Err.Description & vbCrLf & txtInfo.Text
 
     End Sub
 
