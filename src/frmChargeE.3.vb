@@ -27,8 +27,11 @@ Partial Public Class frmChargeE
             'example +CMGR: "REC UNREAD","<sender>",,"08/10/14,01:02:31+00",145,4,0,0,"<centre>",145,15
 
             Dim lastbf As Integer = Msgstr.IndexOf("+CMGR:")
+            Dim isList As Boolean = lastbf < 0
+            If isList Then lastbf = Msgstr.IndexOf("+CMGL:")
             ' The offset of 6 is the length of "+CMGR:".
             Dim ReadyStr As String = Msgstr.Substring(lastbf + 6, Msgstr.Length - lastbf - 6) 'CUT +CMGR: From SMS
+            If isList AndAlso lastbf >= 0 Then ReadyStr = ReadyStr.Substring(ReadyStr.IndexOf(",") + 1) 'CUT Index
             lastbf = ReadyStr.IndexOf(",")
             msgStat = ReadyStr.Substring(0, lastbf).Trim(Chr(34)).Trim 'CUT Status
 
@@ -50,8 +53,9 @@ Partial Public Class frmChargeE
 
             msgSentT = ReadyStr.Substring(0, lastbf).Trim(Chr(34)).Trim 'CUT Sent Time
             ReadyStr = ReadyStr.Substring(lastbf + 1, ReadyStr.Length - lastbf - 1)
-            ' The body ends at the blank line before the final OK.
+            ' The body ends at the blank line before the final OK, or at the end when there is none.
             lastbf = ReadyStr.IndexOf(vbNewLine & vbNewLine & "OK")
+            If lastbf < 0 Then lastbf = ReadyStr.Length
 
             msgSrng = ReadyStr.Substring(0, lastbf).Trim(Chr(34)).Trim(Chr(13)).Trim 'CUT Sent Srng
             lastbf = msgSrng.IndexOf(vbNewLine)
@@ -102,7 +106,7 @@ Partial Public Class frmChargeE
 
             If msgSrng.Contains("Recharging of EGP") Then
                 'Example "... To <number> of EGP 5.00. Your new balance is EGP 853.07. Orange Customer Care"
-                lastbf = msgSrng.IndexOf("To")
+                lastbf = msgSrng.IndexOf("To", System.StringComparison.OrdinalIgnoreCase)
                 ' This takes the 12 characters after the first "To". Trim removes the leading
                 ' space.
                 Dim mbrStr As String = msgSrng.Substring(lastbf + 2, 12).Trim
@@ -183,7 +187,7 @@ Partial Public Class frmChargeE
                 Dim CSLE As Double = GetNumberFromString(msgSrng.Substring(lastbf + 4, 7).Trim(Chr(34)))
                 ' On a single-line If, Return runs only when the number is long enough. A shorter
                 ' number falls through to the later patterns.
-                If mbrStr.Length >= 11 Then AddSmsRep(mbrStr, msgSentT, msgSrng, CSLE, 1, msgSentD) : Return True
+                If mbrStr.Length >= 11 AndAlso msgSrng.Contains("للرقم") Then AddSmsRep(mbrStr, msgSentT, msgSrng, CSLE, 1, msgSentD) : Return True
             End If
 
 
@@ -229,7 +233,7 @@ Partial Public Class frmChargeE
                 Return True
             End If
 
-            If msgSrng.Contains("لا يمكن تنفيذ طبلك في هذا الوقت") Then
+            If msgSrng.Contains("لا يمكن تنفيذ طلبك في هذا الوقت") Then
                 txtInfo.Text = msgSrng & vbCrLf & txtInfo.Text
                 lblSmsCE.Text = Val(lblSmsCE.Text) + 1
                 AddSmsRep("000000", msgSentT, msgSrng, 0, 0, msgSentD)
@@ -281,8 +285,7 @@ Partial Public Class frmChargeE
 
     Private Sub ReadSMSMEMobinil()
         On Error Resume Next
-        ' Indexes 0 to 100 give room for 101 messages. A further one fails on assignment and is
-        ' skipped.
+        ' Indexes 0 to 100 give room for 101 messages. The array is grown for any further one.
         Dim RedArray(100) As String
         Dim MstartPoint As Integer = 0
         Dim NstartPoint As Integer = 0
@@ -318,6 +321,7 @@ Partial Public Class frmChargeE
             ' to the next header.
             If NstartPoint = -1 Then MsgLng = redmsg.Length - MstartPoint - 5 Else MsgLng = NstartPoint - MstartPoint
             indx += 1
+            If indx > RedArray.GetUpperBound(0) Then ReDim Preserve RedArray(indx)
             RedArray(indx) = redmsg.Substring(MstartPoint, MsgLng).Trim(Chr(13)).Trim
             If NstartPoint = -1 Then Exit While
             MstartPoint = NstartPoint
