@@ -19,14 +19,17 @@ Partial Public Class frmChargeE
         For xx = 29 To 0 Step -1
             msgIndex = 0 : msgStat = "" : msgSentNum = "" : msgSentD = "" : msgSentT = "" : msgSrng = ""
             SPM.WriteLine("AT+CMGR=" & xx.ToString & "" & Chr(13))
+            myStr = ""
             For i = 0 To 30
                 Threading.Thread.Sleep(300)
-                myStr = SPM.ReadExisting
+                myStr = myStr & SPM.ReadExisting
                 If myStr.Contains("+CMTI: ""ME"",") Then chkReadME.Checked = True
                 If myStr.Contains("+CMGR:") Then
-                    times(myCounter) = xx
-                    myCounter = myCounter + 1
-                    Exit For
+                    If myStr.Contains(vbCrLf & vbCrLf & "OK") Then
+                        times(myCounter) = xx
+                        myCounter = myCounter + 1
+                        Exit For
+                    End If
                 Else
                     If myStr.Contains(vbCrLf & "OK") Then Exit For
                 End If
@@ -84,7 +87,7 @@ Partial Public Class frmChargeE
                 GoTo GOTO2
             End If
             If msgSrng.Contains("Recharging of EGP") Then
-                myLoc = msgSrng.IndexOf("To")
+                myLoc = msgSrng.IndexOf("To", System.StringComparison.OrdinalIgnoreCase)
                 Dim mynum As String = msgSrng.Substring(myLoc + 2, 12).Trim
                 myLoc = msgSrng.IndexOf("of EGP")
                 Dim myVal As Double = GetNumberFromString(msgSrng.Substring(myLoc + 6, 6).Trim(""""c))
@@ -154,7 +157,7 @@ Partial Public Class frmChargeE
                 Dim mynum As String = msgSrng.Substring(myLoc + 6, 11).Trim
                 myLoc = msgSrng.IndexOf("لشحن")
                 Dim myVal As Double = GetNumberFromString(msgSrng.Substring(myLoc + 4, 7).Trim(""""c))
-                If mynum.Length >= 11 Then AddSmsRep(mynum, msgSentT, msgSrng, myVal, 1, msgSentD)
+                If mynum.Length >= 11 AndAlso msgSrng.Contains("للرقم") Then AddSmsRep(mynum, msgSentT, msgSrng, myVal, 1, msgSentD)
                 GoTo GOTO2
             End If
             If msgSrng.Contains("تم شحن") Then
@@ -166,7 +169,7 @@ Partial Public Class frmChargeE
                 myLoc = msgSrng.IndexOf("رصيدك الجديد")
                 myBal = GetNumberFromString(msgSrng.Substring(myLoc + 12, msgSrng.Length - 13 - myLoc).Trim(""""c))
                 If (myBal) < Val(lblBalanceM.Text) Or Val(lblBalanceM.Text) <= 0 Then lblBalanceM.Text = myBal
-                If mynum.Length >= 11 Then AddSmsRep(mynum, msgSentT, msgSrng, myVal, 1, msgSentD)
+                If mynum.Length >= 11 AndAlso msgSrng.Contains("للرقم ") Then AddSmsRep(mynum, msgSentT, msgSrng, myVal, 1, msgSentD)
                 GoTo GOTO2
             End If
 
@@ -196,7 +199,7 @@ Partial Public Class frmChargeE
                 AddSmsRep("000000", msgSentT, msgSrng, 0, 0, msgSentD)
                 GoTo GOTO2
             End If
-            If msgSrng.Contains("لا يمكن تنفيذ طبلك في هذا الوقت") Then
+            If msgSrng.Contains("لا يمكن تنفيذ طلبك في هذا الوقت") Then
                 txtInfo.Text = msgSrng & vbCrLf & txtInfo.Text
                 lblSmsCE.Text = Val(lblSmsCE.Text) + 1
                 AddSmsRep("000000", msgSentT, msgSrng, 0, 0, msgSentD)
@@ -252,11 +255,6 @@ GOTO2:
         MyStrx = myst.Substring(0, myLoc)
         msgIndex = Val(MyStrx.Trim)
 
-        SPV.WriteLine("AT+CMGD=" & msgIndex.ToString & "" & Chr(13))
-        Threading.Thread.Sleep(100)
-
-        Dim musStr As String
-        musStr = SPV.ReadExisting
         myst = myst.Substring(myLoc + 1, myst.Length - myLoc - 1)
         myLoc = myst.IndexOf(",")
         msgStat = myst.Substring(0, myLoc).Trim(""""c).Trim
@@ -276,6 +274,11 @@ GOTO2:
         If myLoc >= 0 Then
             msgSrng = msgSrng.Substring(0, myLoc).Trim(""""c).Trim.Trim(""""c).Trim(vbCr).Trim
         End If
+        If Err.Number <> 0 Then Return False
+        SPV.WriteLine("AT+CMGD=" & msgIndex.ToString & "" & Chr(13))
+        Threading.Thread.Sleep(100)
+        Dim musStr As String
+        musStr = SPV.ReadExisting
 
 
         If msgSrng.Contains("0627064806340643002006390644064900200627064406270646062A064706270621002000300020064A0631062C06490020062706440634062D0646002E") Then
@@ -310,7 +313,6 @@ GOTO2:
             Dim myrng As Double = GetNumberFromString(msgSrng.Substring(myLoc + 4, 8).Trim(""""c))
 
             If mynum.Length >= 11 Then AddSmsRep(mynum, msgSentT, msgSrng, myrng, 2, msgSentD)
-            lblSmsC.Text = Val(lblSmsC.Text) + 1
 
             Return True
         End If
@@ -390,6 +392,7 @@ GOTO2:
                 myLen = l - i
             End If
             myArrCc += 1
+            If myArrCc > myArrC.GetUpperBound(0) Then ReDim Preserve myArrC(myArrCc)
             myArrC(myArrCc) = myStr.Substring(i, myLen).Trim(vbCr).Trim
             If l = -1 Then
                 Exit While
@@ -433,6 +436,7 @@ GOTO2:
                 myLen = l - i
             End If
             myArrCc += 1
+            If myArrCc > myArrC.GetUpperBound(0) Then ReDim Preserve myArrC(myArrCc)
             myArrC(myArrCc) = myStr.Substring(i, myLen).Trim(vbCr).Trim
             If l = -1 Then
                 Exit While
