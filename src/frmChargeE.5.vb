@@ -20,9 +20,6 @@ Partial Public Class frmChargeE
             SPos = tmpst.IndexOf(",")
             tmpst1 = tmpst.Substring(0, SPos)
             msgIndex = Val(tmpst1.Trim)
-            SPE.WriteLine("AT+CMGD=" & msgIndex.ToString & ControlChars.Cr)
-            Thread.Sleep(100)
-            Dim rStr As String = SP1.ReadExisting
             tmpst = tmpst.Substring(SPos + 1, tmpst.Length - SPos - 1)
             SPos = tmpst.IndexOf(",")
             msgStat = tmpst.Substring(0, SPos).Trim(New Char() {Chr(34)}).Trim
@@ -42,6 +39,10 @@ Partial Public Class frmChargeE
             If (SPos >= 0) Then
                 msgSrng = msgSrng.Substring(0, SPos).Trim(New Char() {Chr(34)}).Trim.Trim(New Char() {Chr(34)}).Trim(New Char() {Chr(13)}).Trim
             End If
+            If Err.Number <> 0 Then Return False
+            SPE.WriteLine("AT+CMGD=" & msgIndex.ToString & ControlChars.Cr)
+            Thread.Sleep(100)
+            Dim rStr As String = SPE.ReadExisting
 
             Dim Amount As Double
             Dim BAmount As Double
@@ -49,30 +50,28 @@ Partial Public Class frmChargeE
                 SPos = msgSrng.IndexOf("EGP to 2")
                 tmpst1 = msgSrng.Substring(SPos + 8, 11).Trim
                 SPos = msgSrng.IndexOf("Balance ")
-                Amount = GetNumberFromString(msgSrng.Substring(SPos + 8, 10).Trim)
+                Amount = GetNumberFromString(msgSrng.Substring(SPos + 8, Math.Min(10, msgSrng.Length - SPos - 8)).Trim)
                 If (Val(lblBalanceE.Text) > Amount) Or (Val(lblBalanceE.Text) <= 0) Then
                     lblBalanceE.Text = Amount
                 End If
                 SPos = msgSrng.IndexOf("recharged")
                 BAmount = GetNumberFromString(msgSrng.Substring(SPos + 9, 8).Trim)
-                If tmpst1.Length >= 11 Then
+                If Len(tmpst1) >= 11 Then
                     AddSmsRep(tmpst1, msgSentT, msgSrng, BAmount, 3, msgSentD)
-                    lblSmsC.Text = Val(lblSmsC.Text) + 1
                 End If
                 Return True
             ElseIf (msgSrng.Contains("You have successfully transfered")) Then
                 SPos = msgSrng.IndexOf("EGP to 2")
                 tmpst1 = msgSrng.Substring(SPos + 8, 11).Trim
                 SPos = msgSrng.IndexOf("Balance ")
-                Amount = GetNumberFromString(msgSrng.Substring(SPos + 8, 10).Trim)
+                Amount = GetNumberFromString(msgSrng.Substring(SPos + 8, Math.Min(10, msgSrng.Length - SPos - 8)).Trim)
                 If (Val(lblBalanceE.Text) > Amount) Or (Val(lblBalanceE.Text) <= 0) Then
                     lblBalanceE.Text = Amount
                 End If
                 SPos = msgSrng.IndexOf("transfered")
                 BAmount = GetNumberFromString(msgSrng.Substring(SPos + 10, 8).Trim(New Char() {Chr(34)}))
-                If tmpst1.Length >= 11 Then
+                If Len(tmpst1) >= 11 Then
                     AddSmsRep(tmpst1, msgSentT, msgSrng, BAmount, 3, msgSentD)
-                    lblSmsC.Text = Val(lblSmsC.Text) + 1
                 End If
                 Return True
             ElseIf (msgSrng.Contains("You have successfully received")) Then
@@ -81,7 +80,7 @@ Partial Public Class frmChargeE
                 tmpst1 = msgSrng.Substring(SPos + 6, 11).Trim
                 SPos = msgSrng.IndexOf("received ")
                 BAmount = GetNumberFromString(msgSrng.Substring(SPos + 9, 8).Trim(New Char() {Chr(34)}))
-                If (tmpst1.Length >= 10) Then
+                If (Len(tmpst1) >= 10) Then
                     AddImpSms(tmpst1, msgSentT, msgSrng, BAmount, 3, msgSentD)
                 End If
                 Return True
@@ -98,7 +97,7 @@ Partial Public Class frmChargeE
                 If (msgSrng.Contains("تم تحويل")) Then
 
                     SPos = msgSrng.IndexOf("الى ")
-                    tmpst1 = msgSrng.Substring(SPos + 4, 11).Trim
+                    tmpst1 = msgSrng.Substring(SPos + 5, 11).Trim
                     SPos = msgSrng.IndexOf("رصيدك ")
                     Amount = GetNumberFromString(msgSrng.Substring(SPos + 6, 10).Trim)
                     If (Val(lblBalanceE.Text) > Amount) Or (Val(lblBalanceE.Text) <= 0) Then
@@ -106,9 +105,8 @@ Partial Public Class frmChargeE
                     End If
                     SPos = msgSrng.IndexOf("تم تحويل")
                     BAmount = GetNumberFromString(msgSrng.Substring(SPos + 8, 8).Trim)
-                    If tmpst1.Length >= 11 Then
+                    If Len(tmpst1) >= 11 Then
                         AddSmsRep(tmpst1, msgSentT, msgSrng, BAmount, 3, msgSentD)
-                        lblSmsC.Text = Val(lblSmsC.Text) + 1
                     End If
                     Return True
                 ElseIf (msgSrng.Contains("فشلت")) Then
@@ -160,11 +158,11 @@ Partial Public Class frmChargeE
                 lngth = SecPos - FirstPos
             End If
             cnt += 1
+            If cnt > Alltxt.GetUpperBound(0) Then ReDim Preserve Alltxt(cnt)
             Alltxt(cnt) = St.Substring(FirstPos, lngth).Trim(New Char() {ControlChars.Cr}).Trim
             If (SecPos = -1) Then Exit Do
             FirstPos = SecPos
         Loop
-        lblSmsC.Text = Val(lblSmsC.Text) + cnt + 1
         If cnt >= 0 Then
             Dim I As Integer
             For I = 0 To cnt
@@ -215,7 +213,7 @@ Partial Public Class frmChargeE
                 Application.DoEvents()
             End If
         Next
-        If (K = 30) Then
+        If (I > 30) Then
             txtInfo.Text = "خطء فى قراءة عدد الرسائل" & ControlChars.CrLf & txtInfo.Text
 
 
@@ -228,10 +226,12 @@ Partial Public Class frmChargeE
                 msgSentT = ""
                 msgSrng = ""
                 SPE.WriteLine("AT+CMGR=" & I.ToString & ControlChars.Cr)
+                st = ""
                 For K = 0 To 30
                     Thread.Sleep(300)
-                    st = SPE.ReadExisting
-                    If st.Contains("+CMGR:") Then
+                    st &= SPE.ReadExisting
+                    If st.Contains("+CMGR:") AndAlso st.Contains(ControlChars.CrLf & ControlChars.CrLf & "OK") Then
+                        If intcnt > intArr.GetUpperBound(0) Then ReDim Preserve intArr(intcnt)
                         intArr(intcnt) = I
                         intcnt += 1
                         GoTo a1
@@ -274,31 +274,29 @@ a1:
                         SPos = msgSrng.IndexOf("EGP to 2")
                         tmpSt = msgSrng.Substring(SPos + 8, 11).Trim
                         SPos = msgSrng.IndexOf("Balance ")
-                        Amount = GetNumberFromString(msgSrng.Substring(SPos + 8, 10).Trim)
+                        Amount = GetNumberFromString(msgSrng.Substring(SPos + 8, Math.Min(10, msgSrng.Length - SPos - 8)).Trim)
 
                         If (Val(lblBalanceE.Text) > Amount) Or (Val(lblBalanceE.Text) <= 0) Then
                             lblBalanceE.Text = Amount
                         End If
                         SPos = msgSrng.IndexOf("recharged")
                         BAmount = GetNumberFromString(msgSrng.Substring(SPos + 9, 8).Trim(New Char() {Chr(34)}))
-                        If tmpSt.Length >= 11 Then
+                        If Len(tmpSt) >= 11 Then
                             AddSmsRep(tmpSt, msgSentT, msgSrng, BAmount, 3, msgSentD)
-                            lblSmsC.Text = Val(lblSmsC.Text) + 1
                         End If
 
                     ElseIf (msgSrng.Contains("You have successfully transfered")) Then
                         SPos = msgSrng.IndexOf("EGP to 2")
                         tmpSt = msgSrng.Substring(SPos + 8, 11).Trim
                         SPos = msgSrng.IndexOf("Balance ")
-                        Amount = GetNumberFromString(msgSrng.Substring(SPos + 8, 10).Trim)
+                        Amount = GetNumberFromString(msgSrng.Substring(SPos + 8, Math.Min(10, msgSrng.Length - SPos - 8)).Trim)
                         If (Val(lblBalanceE.Text) > Amount) Or (Val(lblBalanceE.Text) <= 0) Then
                             lblBalanceE.Text = Amount
                         End If
                         SPos = msgSrng.IndexOf("transfered")
                         BAmount = GetNumberFromString(msgSrng.Substring(SPos + 10, 8).Trim(New Char() {Chr(34)}))
-                        If tmpSt.Length >= 11 Then
+                        If Len(tmpSt) >= 11 Then
                             AddSmsRep(tmpSt, msgSentT, msgSrng, BAmount, 3, msgSentD)
-                            lblSmsC.Text = Val(lblSmsC.Text) + 1
                         End If
 
 
@@ -308,7 +306,7 @@ a1:
                         tmpSt = msgSrng.Substring(SPos + 6, 11).Trim
                         SPos = msgSrng.IndexOf("received ")
                         BAmount = GetNumberFromString(msgSrng.Substring(SPos + 9, 8).Trim(New Char() {Chr(34)}))
-                        If (tmpSt.Length >= 10) Then
+                        If (Len(tmpSt) >= 10) Then
                             AddImpSms(tmpSt, msgSentT, msgSrng, BAmount, 3, msgSentD)
                         End If
 
@@ -332,9 +330,8 @@ a1:
                             End If
                             SPos = msgSrng.IndexOf("تم تحويل")
                             BAmount = GetNumberFromString(msgSrng.Substring(SPos + 8, 8).Trim(New Char() {Chr(34)}))
-                            If tmpSt.Length >= 11 Then
+                            If Len(tmpSt) >= 11 Then
                                 AddSmsRep(tmpSt, msgSentT, msgSrng, BAmount, 3, msgSentD)
-                                lblSmsC.Text = Val(lblSmsC.Text) + 1
                             End If
                         ElseIf (msgSrng.Contains("تم شحن")) Then
                             SPos = msgSrng.IndexOf("للرقم")
@@ -347,9 +344,8 @@ a1:
                             End If
                             SPos = msgSrng.IndexOf("تم شحن")
                             BAmount = GetNumberFromString(msgSrng.Substring(SPos + 6, 8).Trim)
-                            If tmpSt.Length >= 11 Then
+                            If Len(tmpSt) >= 11 Then
                                 AddSmsRep(tmpSt, msgSentT, msgSrng, BAmount, 3, msgSentD)
-                                lblSmsC.Text = Val(lblSmsC.Text) + 1
                             End If
 
                         ElseIf (msgSrng.Contains("فشلت")) Then
@@ -418,13 +414,14 @@ a2:
             msgSentT = ""
             msgSrng = ""
             SPE.WriteLine("AT+CMGR=" & I.ToString & ControlChars.Cr)
+            st = ""
             For K = 0 To 30
                 Thread.Sleep(300)
-                st = SPE.ReadExisting
+                st &= SPE.ReadExisting
                 If st.Contains("+CMTI: " & Chr(34) & "ME" & Chr(34) & ",") Then
                     chkReadME.Checked = True
                 End If
-                If st.Contains("+CMGR:") Then
+                If st.Contains("+CMGR:") AndAlso st.Contains(ControlChars.CrLf & ControlChars.CrLf & "OK") Then
                     intArr(intcnt) = I
                     intcnt += 1
                     GoTo a1
@@ -467,31 +464,29 @@ a1:
                     SPos = msgSrng.IndexOf("EGP to 2")
                     tmpSt = msgSrng.Substring(SPos + 8, 11).Trim
                     SPos = msgSrng.IndexOf("Balance ")
-                    Amount = GetNumberFromString(msgSrng.Substring(SPos + 8, 10).Trim(New Char() {Chr(34)}))
+                    Amount = GetNumberFromString(msgSrng.Substring(SPos + 8, Math.Min(10, msgSrng.Length - SPos - 8)).Trim(New Char() {Chr(34)}))
 
                     If (Val(lblBalanceE.Text) > Amount) Or (Val(lblBalanceE.Text) <= 0) Then
                         lblBalanceE.Text = Amount
                     End If
                     SPos = msgSrng.IndexOf("recharged")
                     BAmount = GetNumberFromString(msgSrng.Substring(SPos + 9, 8).Trim(New Char() {Chr(34)}))
-                    If tmpSt.Length >= 11 Then
+                    If Len(tmpSt) >= 11 Then
                         AddSmsRep(tmpSt, msgSentT, msgSrng, BAmount, 3, msgSentD)
-                        lblSmsC.Text = Val(lblSmsC.Text) + 1
                     End If
 
                 ElseIf (msgSrng.Contains("You have successfully transfered")) Then
                     SPos = msgSrng.IndexOf("EGP to 2")
                     tmpSt = msgSrng.Substring(SPos + 8, 11).Trim
                     SPos = msgSrng.IndexOf("Balance ")
-                    Amount = GetNumberFromString(msgSrng.Substring(SPos + 8, 10).Trim)
+                    Amount = GetNumberFromString(msgSrng.Substring(SPos + 8, Math.Min(10, msgSrng.Length - SPos - 8)).Trim)
                     If (Val(lblBalanceE.Text) > Amount) Or (Val(lblBalanceE.Text) <= 0) Then
                         lblBalanceE.Text = Amount
                     End If
                     SPos = msgSrng.IndexOf("transfered")
                     BAmount = GetNumberFromString(msgSrng.Substring(SPos + 10, 8).Trim(New Char() {Chr(34)}))
-                    If tmpSt.Length >= 11 Then
+                    If Len(tmpSt) >= 11 Then
                         AddSmsRep(tmpSt, msgSentT, msgSrng, BAmount, 3, msgSentD)
-                        lblSmsC.Text = Val(lblSmsC.Text) + 1
                     End If
 
                 ElseIf (msgSrng.Contains("You have successfully received")) Then
@@ -500,7 +495,7 @@ a1:
                     tmpSt = msgSrng.Substring(SPos + 6, 11).Trim
                     SPos = msgSrng.IndexOf("received ")
                     BAmount = GetNumberFromString(msgSrng.Substring(SPos + 9, 8).Trim(New Char() {Chr(34)}))
-                    If (tmpSt.Length >= 10) Then
+                    If (Len(tmpSt) >= 10) Then
                         AddImpSms(tmpSt, msgSentT, msgSrng, BAmount, 3, msgSentD)
                     End If
 
@@ -524,9 +519,8 @@ a1:
                         End If
                         SPos = msgSrng.IndexOf("تم تحويل")
                         BAmount = GetNumberFromString(msgSrng.Substring(SPos + 8, 8).Trim(New Char() {Chr(34)}))
-                        If tmpSt.Length >= 11 Then
+                        If Len(tmpSt) >= 11 Then
                             AddSmsRep(tmpSt, msgSentT, msgSrng, BAmount, 3, msgSentD)
-                            lblSmsC.Text = Val(lblSmsC.Text) + 1
                         End If
                     ElseIf (msgSrng.Contains("فشلت")) Then
                         txtInfo.Text = msgSrng & ControlChars.CrLf & txtInfo.Text
