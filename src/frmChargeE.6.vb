@@ -64,7 +64,7 @@ Partial Public Class frmChargeE
                 ret4 = ("AT+CUSD=1,""" + "31" + """,15")
                 SPM.WriteLine((ret4 + Chr(13)))
                 Thread.Sleep(500)
-            ElseIf ret3.Contains("+CUSD:2") Or ret3.Contains("+CUSD:4") Then
+            ElseIf ret3.Contains("+CUSD:2") Or ret3.Contains("+CUSD:4") Or ret3.Contains("+CUSD: 2") Or ret3.Contains("+CUSD: 4") Then
                 txtInfo.Text = "خطء فى الاتصال وجارى تغيير نظام الشبكة" + Chr(13) & Chr(10) + Me.txtInfo.Text
                 ' This is sent before giving up. The attempt still returns ERROR, and the user is
                 ' asked to retry if the credit did not arrive.
@@ -78,7 +78,7 @@ Partial Public Class frmChargeE
                 SPM.WriteLine((ret4 + Chr(13)))
                 Thread.Sleep(500)
 
-            ElseIf ret3.Contains("+CUSD: 0,") Or ret3.Contains("+CUSD:5") Then
+            ElseIf ret3.Contains("+CUSD: 0,") Or ret3.Contains("+CUSD:5") Or ret3.Contains("+CUSD: 5,") Then
                 If ret3.Contains("062A06450020062A06460641064A06") Then
                     lblInfoRet.Text = "تم تنفيذ طلبكم"
                     Return "OK"
@@ -100,6 +100,7 @@ Partial Public Class frmChargeE
                     ' The status prefix "+CUSD: 0," is 9 characters, so I2 + 10 also skips the
                     ' opening quote. For +CUSD: 0,"ABCD",15 this leaves ABCD",15, and the text
                     ' before the first comma, with quotes trimmed, is ABCD.
+                    EE = ""
                     Dim EEDe As String = ret3.Substring(I2 + 10, ret3.Length - I2 - 10).Trim.Trim("o").Trim(Chr(13)).Trim(Chr(13)).Trim
                     I2 = EEDe.IndexOf(",")
                     EE = EEDe.Substring(0, I2).Trim.Trim(Chr(34)).Trim(",").Trim(Chr(34))
@@ -107,7 +108,7 @@ Partial Public Class frmChargeE
                     ' functions read theirs as big-endian UTF-16 instead.
                     Dim EED As String = publicdic.Decode7Bit(EE)
                     lblInfoRet.Text = EED
-                    If EED.Contains(" is being processed") = True Then
+                    If EED IsNot Nothing AndAlso EED.Contains(" is being processed") = True Then
                         lblInfoRet.Text = "تم تنفيذ طلبكم"
                         Return "OK"
                     ElseIf EED.Contains("error occurred while processing") Then
@@ -173,10 +174,10 @@ Partial Public Class frmChargeE
             If Val(Me.txtControl.Text) = 205 And Len(ret3) >= 2 Then
                 txtInfo.Text = ret3 + Chr(13) & Chr(10) + Me.txtInfo.Text
             End If
-            If ret3.Contains("+CUSD:2") Or ret3.Contains("+CUSD:4") Then
+            If ret3.Contains("+CUSD:2") Or ret3.Contains("+CUSD:4") Or ret3.Contains("+CUSD: 2") Or ret3.Contains("+CUSD: 4") Then
                 txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" + Chr(13) & Chr(10) + Me.txtInfo.Text
                 Return "ERROR"
-            ElseIf ret3.Contains("+CUSD: 0,") Or ret3.Contains("+CUSD:5") Then
+            ElseIf ret3.Contains("+CUSD: 0,") Or ret3.Contains("+CUSD:5") Or ret3.Contains("+CUSD: 5,") Then
                 If ret3.Contains("D9775D0E9297E3F5F29C0E4ACF41E272DA7") Then
                     lblInfoRet.Text = "Your request is being processed"
                     Return "OK"
@@ -193,6 +194,7 @@ Partial Public Class frmChargeE
                     Else
                         I2 = ret3.IndexOf("+CUSD: 5,")
                     End If
+                    EE = ""
                     Dim EEDe As String = ret3.Substring(I2 + 10, ret3.Length - I2 - 10).Trim.Trim("o").Trim(Chr(13)).Trim(Chr(13)).Trim
                     I2 = EEDe.IndexOf(",")
                     EE = EEDe.Substring(0, I2).Trim.Trim(Chr(34)).Trim(",").Trim(Chr(34))
@@ -313,6 +315,7 @@ Partial Public Class frmChargeE
                     lblInfoRet.Text = "Credit Transfer failed. Error: ERROR"
                     Return "ERROR"
                 End If
+                EED = ""
                 EED = System.Text.Encoding.BigEndianUnicode.GetString(EEChargeResult)
                 lblInfoRet.Text = EED
                 If EED.Contains("تمت العملية بنجاح") Then
@@ -344,7 +347,7 @@ Partial Public Class frmChargeE
     ''' </summary>
     Private Function chargeThisEtislatwholesale(ByVal EEnum As String, ByVal EEmony As Double) As String
         On Error Resume Next
-        If EEnum.Trim.Length <> 11 Or publicdic.ChargePassM.Length < 3 Then Return "ERROR"
+        If EEnum.Trim.Length <> 11 Or publicdic.ChargePassE.Length < 3 Then Return "ERROR"
         lblCSNum.Text = EEnum
         lblCSMony.Text = EEmony
         Dim ret4, ret3, ret041 As String
@@ -405,10 +408,10 @@ Partial Public Class frmChargeE
                 ret4 = ("AT+CUSD=1,""" + "31" + """,15")
                 SPE.WriteLine((ret4 + Chr(13)))
                 Thread.Sleep(500)
-            ElseIf ret3.Contains("+CUSD:2") Or ret3.Contains("+CUSD:4") Then
+            ElseIf ret3.Contains("+CUSD:2") Or ret3.Contains("+CUSD:4") Or ret3.Contains("+CUSD: 2") Or ret3.Contains("+CUSD: 4") Then
                 txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" + Chr(13) & Chr(10) + Me.txtInfo.Text
                 Return "ERROR"
-            ElseIf ret3.Contains("+CUSD: 0,") Or ret3.Contains("+CUSD:5") Then
+            ElseIf ret3.Contains("+CUSD: 0,") Or ret3.Contains("+CUSD:5") Or ret3.Contains("+CUSD: 5,") Then
                 Dim I2 As Int32
                 If ret3.Contains("+CUSD: 0,") Then
                     I2 = ret3.IndexOf("+CUSD: 0,")
@@ -490,9 +493,10 @@ TryAgain3:
                 ret4 = ("AT+CUSD=1,""" + EEnum.Trim + """,15")
                 SPV.WriteLine((ret4 + Chr(13)))
                 Thread.Sleep(1000)
-                ' This jumps past the loop's own sleep and its counter. Each prompt is answered
+                ' This jumps past the loop's own sleep but counts in I. Each prompt is answered
                 ' and the port is read again after the 1000 ms wait.
-                GoTo TryAgain3
+                I += 1
+                If I <= 40 Then GoTo TryAgain3
             End If
 
             If ret3.Contains("+CUSD: 0,") Then
@@ -512,7 +516,7 @@ TryAgain3:
                     Return "ERROR"
                 End If
 
-            ElseIf ret3.Contains("+CUSD:2") Or ret3.Contains("+CUSD:4") Then
+            ElseIf ret3.Contains("+CUSD:2") Or ret3.Contains("+CUSD:4") Or ret3.Contains("+CUSD: 2") Or ret3.Contains("+CUSD: 4") Then
                 txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" + Chr(13) & Chr(10) + Me.txtInfo.Text
                 Return "ERROR"
             Else
@@ -557,7 +561,8 @@ TryAgain3:
                 ret4 = ("AT+CUSD=1,""" + EEnum.Trim + """,15")
                 SPV.WriteLine((ret4 + Chr(13)))
                 Thread.Sleep(1000)
-                GoTo TryAgain3
+                I += 1
+                If I <= 40 Then GoTo TryAgain3
             End If
 
             If ret3.Contains("+CUSD: 0,") Then
@@ -577,7 +582,7 @@ TryAgain3:
                     Return "ERROR"
                 End If
 
-            ElseIf ret3.Contains("+CUSD:2") Or ret3.Contains("+CUSD:4") Then
+            ElseIf ret3.Contains("+CUSD:2") Or ret3.Contains("+CUSD:4") Or ret3.Contains("+CUSD: 2") Or ret3.Contains("+CUSD: 4") Then
                 txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" + Chr(13) & Chr(10) + Me.txtInfo.Text
                 Return "ERROR"
             Else
