@@ -86,7 +86,7 @@ Partial Public Class frmChargeE
             ' off the queue whatever the result. A failed one survives only as the FaultDone row
             ' written below, which ReturnToConfirmed can put back. Every exit above this line
             ' leaves the order queued.
-            objDataSHN.DatabaseCommand("Delete From okconfnums WHERE etel = '" & Replace(eePass, "'", "''") & "'")
+            objDataSHN.DatabaseCommand("Delete From okconfnums WHERE etel = '" & Replace(eePass, "'", "''") & "' And kid = " & Val(KID))
             ' emony is converted implicitly from text to the Double parameter. Val(etype) = 1
             ' means retail; any other value means wholesale.
             rslt = ChargeTONumber(Kcode, etel, emony, Val(etype))
@@ -110,7 +110,7 @@ Partial Public Class frmChargeE
             ' Text fields have quotes doubled. Numeric fields go through Val, so "25" stores 25
             ' and non-numeric text stores 0. rdate is today's date, while edate keeps the order's
             ' date.
-            objDataSHN.DatabaseCommand("Insert Into FaultDone (ecode,ename,etel,emony,etime,edate,Kcode,enum,rtime,rdate,etype,rsms,sheeft,euser,KID) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & edate & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "', '" & Today & "', #" & System.DateTime.Today & "#,  " & Val(etype) & " ,  '" & Replace(lblInfoRet.Text, "'", "''") & "' ,  " & CurrSheeft & " ,  '" & Replace(Usrname, "'", "''") & "' ,  " & Val(KID) & ")")
+            objDataSHN.DatabaseCommand("Insert Into FaultDone (ecode,ename,etel,emony,etime,edate,Kcode,enum,rtime,rdate,etype,emonyval,rsms,sheeft,euser,KID) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "', '" & TimeOfDay & "', #" & System.DateTime.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,  " & Val(etype) & " ,  " & Val(emonyval) & " ,  '" & Replace(lblInfoRet.Text, "'", "''") & "' ,  " & CurrSheeft & " ,  '" & Replace(Usrname, "'", "''") & "' ,  " & Val(KID) & ")")
             ' Lets the updated counters and log repaint before control returns.
             Application.DoEvents()
 
@@ -122,8 +122,8 @@ Partial Public Class frmChargeE
                 txtInfo.Text = "تم تحويل  مبلغ " & emony & "على رقم " & etel & "جملة بنجاح" & vbCrLf & txtInfo.Text
             End If
             Application.DoEvents()
-            ' Unlike the FaultDone row, this one keeps emonyval and has no rsms.
-            objDataSHN.DatabaseCommand("Insert Into chargedone (ecode,ename,etel,emony,etime,edate,Kcode,enum,rtime,rdate,etype,emonyval,sheeft,euser,KID) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & edate & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "', '" & Today & "', #" & System.DateTime.Today & "#,  " & Val(etype) & " ,  " & Val(emonyval) & " ,  " & CurrSheeft & " ,  '" & Replace(Usrname, "'", "''") & "' ,  " & Val(KID) & ")")
+            ' Unlike the FaultDone row, this one has no rsms.
+            objDataSHN.DatabaseCommand("Insert Into chargedone (ecode,ename,etel,emony,etime,edate,Kcode,enum,rtime,rdate,etype,emonyval,sheeft,euser,KID) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "', '" & TimeOfDay & "', #" & System.DateTime.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,  " & Val(etype) & " ,  " & Val(emonyval) & " ,  " & CurrSheeft & " ,  '" & Replace(Usrname, "'", "''") & "' ,  " & Val(KID) & ")")
             Application.DoEvents()
             ' Shown balances are lowered locally by the charged amount, not re-read. Example:
             ' lblBalanceM "500" with emony "50" shows 450.
@@ -202,9 +202,9 @@ Partial Public Class frmChargeE
         KID = objDataTabletemp.Rows(0).Item("KID")
         emonyval = objDataTabletemp.Rows(0).Item("emonyval")
         If eflages = 1 Then 'return it confirmed to return errors
-            objDataSHN.DatabaseCommand("Insert Into okconfnums (ecode,ename,etel,emony,etime,edate,Kcode,enum,etype,emonyval,KID) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & edate & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "',  " & Val(etype) & " ,  " & Val(emonyval) & " ,  " & Val(KID) & ")")
+            objDataSHN.DatabaseCommand("Insert Into okconfnums (ecode,ename,etel,emony,etime,edate,Kcode,enum,etype,emonyval,KID) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "',  " & Val(etype) & " ,  " & Val(emonyval) & " ,  " & Val(KID) & ")")
         Else 'used to delete it not return to confirmed
-            objDataSHN.DatabaseCommand("Insert Into wantednumsDel (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,etype) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & edate & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "',  " & Val(emonyval) & " ,  " & Val(etype) & ")")
+            objDataSHN.DatabaseCommand("Insert Into wantednumsDel (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,etype) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "',  " & Val(emonyval) & " ,  " & Val(etype) & ")")
         End If
 
         objDataSHN.DatabaseCommand("Delete From FaultDone WHERE kid = " & eePass)
@@ -244,9 +244,9 @@ Partial Public Class frmChargeE
         KID = objDataTabletemp.Rows(0).Item("KID")
         emonyval = objDataTabletemp.Rows(0).Item("emonyval")
         If Eflags = 1 Then
-            objDataSHN.DatabaseCommand("Insert Into wantednums (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,etype) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & edate & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "',  " & Val(emonyval) & " ,  " & Val(etype) & ")")
+            objDataSHN.DatabaseCommand("Insert Into wantednums (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,etype) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "',  " & Val(emonyval) & " ,  " & Val(etype) & ")")
         Else
-            objDataSHN.DatabaseCommand("Insert Into wantednumsDel (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,sheeft,euser,etype) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & edate & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "',  " & Val(emonyval) & " ,  " & CurrSheeft & " ,  '" & Replace(Usrname, "'", "''") & "' ,  " & Val(etype) & ")")
+            objDataSHN.DatabaseCommand("Insert Into wantednumsDel (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,sheeft,euser,etype) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "',  " & Val(emonyval) & " ,  " & CurrSheeft & " ,  '" & Replace(Usrname, "'", "''") & "' ,  " & Val(etype) & ")")
         End If
 
         objDataSHN.DatabaseCommand("Delete From okconfnums WHERE kid = " & eePass)
@@ -284,7 +284,7 @@ Partial Public Class frmChargeE
         KID = objDataTabletemp.Rows(0).Item("KID")
         emonyval = objDataTabletemp.Rows(0).Item("emonyval")
 
-        objDataSHN.DatabaseCommand("Insert Into wantednumsDel (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,sheeft,euser,etype) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & edate & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "',  " & Val(emonyval) & " ,  " & CurrSheeft & " ,  '" & Replace(Usrname, "'", "''") & "' ,  " & Val(etype) & ")")
+        objDataSHN.DatabaseCommand("Insert Into wantednumsDel (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,sheeft,euser,etype) Values ('" & Replace(ecode, "'", "''") & "', '" & Replace(ename, "'", "''") & "', '" & Replace(etel, "'", "''") & "',  " & Val(emony) & " , '" & Replace(etime, "'", "''") & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & Replace(Kcode, "'", "''") & "', '" & Replace([enum], "'", "''") & "',  " & Val(emonyval) & " ,  " & CurrSheeft & " ,  '" & Replace(Usrname, "'", "''") & "' ,  " & Val(etype) & ")")
 
         objDataSHN.DatabaseCommand("Delete From wantednums WHERE kid = " & eePass)
         Application.DoEvents()
@@ -401,7 +401,7 @@ Partial Public Class frmChargeE
 
         ' Filters on edate, the order's own date carried over from okconfnums, not rdate. A
         ' failure logged today for an order dated earlier is not listed.
-        objDataTabletemp = objDataSHN.QueryDatabase("SELECT  * FROM FaultDone where edate = #" & System.DateTime.Today & "#")
+        objDataTabletemp = objDataSHN.QueryDatabase("SELECT  * FROM FaultDone where edate = #" & System.DateTime.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#")
         If objDataTabletemp.Rows.Count > 0 Then
             For ij = 0 To objDataTabletemp.Rows.Count - 1
                 drNew = objDataTableTemp2.NewRow()

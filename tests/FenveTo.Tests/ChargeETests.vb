@@ -79,13 +79,13 @@ Public Class ChargeETests
 
     ' Retail orders that the retail entry screen queues (etype 1) are charged here too, each by its carrier's retail dialogue.
     Public Sub RetailRowsInQueueAreCharged()
-        For Each order In {New Object() {"01212345678", 1}, New Object() {"01012345678", 2}, New Object() {"01112345678", 3}}
-            Exec("INSERT INTO okconfnums (etel,etime,edate,ecode,ename,enum,emony,etype,kcode,emonyval,kid) VALUES (?,'10:00:00',?,'0','x','0',10,1,?,11,1)", order(0), Date.Today, order(1))
+        For Each order In {New Object() {"01212345678", 1, 1}, New Object() {"01012345678", 2, 1}, New Object() {"01112345678", 3, 1}, New Object() {"01212345678", 1, 2}}
+            Exec("INSERT INTO okconfnums (etel,etime,edate,ecode,ename,enum,emony,etype,kcode,emonyval,kid) VALUES (?,'10:00:00',?,'0','x','0',10,1,?,11,?)", order(0), Date.Today, order(1), order(2))
         Next
         Dim f = OpenScreen()
         f.btnOKCharge.PerformClick()
         Pump(500)
-        Check(Query("SELECT * FROM chargedone WHERE etype = 1").Rows.Count = 3, "three retail orders in chargedone: " & f.txtInfo.Text)
+        Check(Query("SELECT * FROM chargedone WHERE etype = 1").Rows.Count = 4, "four retail orders in chargedone, two for one number: " & f.txtInfo.Text)
     End Sub
 
     ' SMS dropped into the inboxes are read into their tables; one there when the modems are cleared is gone, one after is read.
