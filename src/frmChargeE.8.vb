@@ -218,7 +218,7 @@ Partial Public Class frmChargeE
 
                 ' Scanning stops once all three networks have a port.
                 If lblM.Text <> "#" And lblE.Text <> "#" And lblV.Text <> "#" Then
-                    Exit Sub
+                    Exit For
                 End If
 
             End If
@@ -234,7 +234,7 @@ Partial Public Class frmChargeE
                 Call TryToConnectThisModem(EE)
 
                 If lblM.Text <> "#" And lblE.Text <> "#" And lblV.Text <> "#" Then
-                    Exit Sub
+                    Exit For
                 End If
 
             End If
@@ -243,6 +243,7 @@ Partial Public Class frmChargeE
         If Not results Is Nothing Then
             results.Dispose()
         End If
+        driveQuery.Dispose()
 
         Application.DoEvents()
         If SP1.IsOpen = True Then
@@ -271,6 +272,13 @@ Partial Public Class frmChargeE
         End If
     End Sub
 
+    Private Function ImsiStartsWith(ByVal Answer As String, ByVal Code As String) As Boolean
+        For Each L As String In Answer.Split(New Char() {Chr(13), Chr(10)}, StringSplitOptions.RemoveEmptyEntries)
+            If L.Trim().StartsWith(Code) Then Return True
+        Next
+        Return False
+    End Function
+
     Private Sub TryToConnectThisModem(ByVal Eport As String)
         ' Any failure, such as a missing or busy port, jumps to the close below. The labels then
         ' stay "#".
@@ -294,7 +302,7 @@ Partial Public Class frmChargeE
         Dim CSQa As String
         Dim CSQE As Integer
 
-        If A.Contains("60201") Then
+        If ImsiStartsWith(A, "60201") Then
             ' The label text keeps the port name. ConnectAllModems reads it later to open SPM, SPV
             ' or SPE.
             lblM.Text = EE
@@ -316,7 +324,7 @@ Partial Public Class frmChargeE
                 End If
             End If
         Else
-            If A.Contains("60203") Then
+            If ImsiStartsWith(A, "60203") Then
                 lblE.Text = EE
                 lbleLogo.Visible = True
                 lblE.Visible = True
@@ -337,7 +345,7 @@ Partial Public Class frmChargeE
                     End If
                 End If
             Else
-                If A.Contains("60202") Then
+                If ImsiStartsWith(A, "60202") Then
                     lblV.Text = EE
                     lblvLogo.Visible = True
                     lblV.Visible = True
@@ -507,24 +515,26 @@ L0:
         ' AT+CUSD.
         SPV.WriteLine("AT+CUSD=1,""*666*6*" & ChargePassV & "#"",15" & Chr(13))
         System.Threading.Thread.Sleep(500)
+        txtbuff = ""
         ' The reply is polled 16 times, 500 ms apart, after an initial 500 ms, which is about 8.5
         ' seconds in all.
         For i As Integer = 0 To 15
             System.Threading.Thread.Sleep(500)
-            txtbuff = SPV.ReadExisting
+            txtbuff = txtbuff & SPV.ReadExisting
             If txtbuff.Contains("+CUSD: 0,") Then
                 Dim itr As Integer = txtbuff.IndexOf("+CUSD: 0,")
                 ' The offset of 10 skips "+CUSD: 0," (nine characters) and the opening quote.
-                txtbuff = txtbuff.Substring(itr + 10, txtbuff.Length - itr - 10).Trim.Trim("o").Trim(vbCrLf).Trim(vbCr).Trim()
-                itr = txtbuff.IndexOf(",")
-                Dim Numus As String = txtbuff.Substring(0, itr).Trim.Trim(Chr(34)).Trim(",").Trim(Chr(34))
+                Dim reply As String = txtbuff.Substring(itr + 10, txtbuff.Length - itr - 10).Trim.Trim("o").Trim(vbCrLf).Trim(vbCr).Trim()
+                itr = reply.IndexOf(",")
+                If itr < 0 Then Continue For
+                Dim Numus As String = reply.Substring(0, itr).Trim.Trim(Chr(34)).Trim(",").Trim(Chr(34))
                 Dim bArr As Byte() = StrToByteArray(Numus.Trim(Chr(34)).Trim(",").Trim(Chr(34)))
 
                 ' The payload is read as big-endian UTF-16 so the Arabic text can be matched.
                 str = System.Text.Encoding.BigEndianUnicode.GetString(bArr)
                 If str.Contains("لا يمكن اتمام طلبكم") Then
                     txtInfo.Text = "الشحن على الطاير متوقف الان" & vbCrLf & txtInfo.Text
-                    Exit Sub
+                    Exit For
                 End If
 
                 If str.Contains("eTopUP:") Then
@@ -599,20 +609,22 @@ L0:
         System.Threading.Thread.Sleep(500)
         Application.DoEvents()
         Dim str As String
+        txtbuff = ""
         ' This waits longer than the other balance check: 41 polls of 500 ms, about 21 seconds.
         For i As Integer = 0 To 40
             System.Threading.Thread.Sleep(500)
-            txtbuff = SPE.ReadExisting
+            txtbuff = txtbuff & SPE.ReadExisting
             If txtbuff.Contains("+CUSD: 0,") Then
                 Dim itr As Integer = txtbuff.IndexOf("+CUSD: 0,")
-                txtbuff = txtbuff.Substring(itr + 10, txtbuff.Length - itr - 10).Trim.Trim("o").Trim(vbCrLf).Trim(vbCr).Trim()
+                Dim reply As String = txtbuff.Substring(itr + 10, txtbuff.Length - itr - 10).Trim.Trim("o").Trim(vbCrLf).Trim(vbCr).Trim()
 
-                itr = txtbuff.IndexOf(",")
-                Dim Numus As String = txtbuff.Substring(0, itr).Trim.Trim(Chr(34)).Trim(",").Trim(Chr(34))
+                itr = reply.IndexOf(",")
+                If itr < 0 Then Continue For
+                Dim Numus As String = reply.Substring(0, itr).Trim.Trim(Chr(34)).Trim(",").Trim(Chr(34))
                 If Numus.Contains("D5E99438D4819C6F90BC0C67E74166F9BB0D2A4E9B4517") Then
                     txtInfo.Text = "USSDC: No reply from ESME" & vbCrLf & txtInfo.Text
                     lblInfoRet.Text = "USSDC: No reply from ESME"
-                    Exit Sub
+                    Exit For
                 End If
                 Dim sze As Double
                 Dim bArr As Byte() = StrToByteArray(Numus.Trim(Chr(34)).Trim(",").Trim(Chr(34)))
