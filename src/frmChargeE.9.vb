@@ -65,7 +65,12 @@ Partial Class frmChargeE
         ' ecode goes in as a number via Val, text fields have each single quote doubled so they
         ' stay inside their SQL literals, and etype is always 2. The carrier column takes 1 for
         ' RBM, 2 for RBV and 3 otherwise.
+        Err.Clear()
         objDataSHN.DatabaseCommand("Insert Into phonebook (ecode,ecomp,telnum,etype ,ename) Values (" & Val(txtEcode.Text.Trim) & "," & Etyp & ",'" & txtTelNum.Text.Trim.Replace("'", "''") & "',2,'" & txtEname.Text.Trim.Replace("'", "''") & "')")
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "نجم المبيعات")
+            Exit Sub
+        End If
         Tempstr = "تم اضافة الرقم  " & txtTelNum.Text.Trim & " الى العميل " & txtEname.Text.Trim & " بنجاح "
         Call GetClientData()
 
@@ -78,7 +83,12 @@ Partial Class frmChargeE
             Exit Sub
         End If
         ' Removes every phonebook row with this number, whichever client it is under.
+        Err.Clear()
         objDataSHN.DatabaseCommand("delete from phonebook where telnum = '" & txtTelNum.Text.Trim.Replace("'", "''") & "' ")
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "نجم المبيعات")
+            Exit Sub
+        End If
         MsgBox("تم الحذف", MsgBoxStyle.Information, "نجم المبيعات")
     End Sub
 
@@ -117,7 +127,7 @@ Partial Class frmChargeE
         End If
         ' The row is built from the preview boxes, not the entry boxes, so it stores exactly what
         ' was previewed. These boxes are cleared only after this insert.
-        objDataSHN.DatabaseCommand("Insert Into okconfnums (etel,etime,edate,ecode,ename,enum,emony,etype,kcode,emonyval,kid) Values ('" & txtNumPrev.Text.Trim.Replace("'", "''") & "','" & TimeOfDay.TimeOfDay.ToString & "',#" & Today.Date & "#,'0','" & lblClientName.Text.Trim.Replace("'", "''") & "','0'," & Val(txtPrevMony.Text) & ",2," & Tp & " , " & GetMonyVal(Val(txtPrevMony.Text)) & " , " & GetEidToday() & " )")
+        objDataSHN.DatabaseCommand("Insert Into okconfnums (etel,etime,edate,ecode,ename,enum,emony,etype,kcode,emonyval,kid) Values ('" & txtNumPrev.Text.Trim.Replace("'", "''") & "','" & TimeOfDay.TimeOfDay.ToString & "',#" & Today.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'0','" & lblClientName.Text.Trim.Replace("'", "''") & "','0'," & Val(txtPrevMony.Text) & ",2," & Tp & " , " & GetMonyVal(Val(txtPrevMony.Text)) & " , " & GetEidToday() & " )")
         txtNumber.Text = ""
         txtEmony.Text = ""
         Prev.Visible = False
