@@ -70,6 +70,7 @@ Partial Public Class frmChargeE
             Exit Sub
         End If
 
+        ReDim intDelList(mesgI)
         For j = (mesgI - 1) To 0 Step -1
             ''''''''''''''''' sms reseting '''''''''''''''''''''''
             msgIndex = 0
@@ -79,10 +80,11 @@ Partial Public Class frmChargeE
             msgSentT = ""
             msgSrng = ""
             SPM.WriteLine("AT+CMGR=" + j.ToString + vbCr)
+            smsIn = ""
             For i = 0 To 30
                 Thread.Sleep(300)
-                smsIn = SPM.ReadExisting()
-                If smsIn.Contains("+CMGR:") = True Then
+                smsIn &= SPM.ReadExisting()
+                If smsIn.Contains("+CMGR:") = True AndAlso smsIn.Contains(vbCrLf + vbCrLf + "OK") = True Then
                     intDelList(intCounter) = j
                     intCounter += 1
                     Exit For
@@ -92,7 +94,7 @@ Partial Public Class frmChargeE
                 End If
                 Application.DoEvents()
             Next i
-            If i >= 30 Then Exit For
+            If i > 30 Then Exit For
             nexTxt = smsIn
             If smsIn.Length > 6 Then
                 kI = nexTxt.IndexOf("+CMGR:")
@@ -152,7 +154,7 @@ Partial Public Class frmChargeE
                     End If
 
                 ElseIf msgSrng.Contains("Recharging of EGP") Then
-                    kI = msgSrng.IndexOf("To")
+                    kI = msgSrng.IndexOf("To", System.StringComparison.OrdinalIgnoreCase)
                     NumE = msgSrng.Substring(kI + 2, 12).Trim
                     kI = msgSrng.IndexOf("of EGP")
                     nrecSac = GetNumberFromString(msgSrng.Substring(kI + 6, 6).Trim(Chr(34)))
@@ -230,7 +232,7 @@ Partial Public Class frmChargeE
                         NumE = msgSrng.Substring(kI + 6, 11).Trim
                         kI = msgSrng.IndexOf("لشحن")
                         nrecSac = GetNumberFromString(msgSrng.Substring(kI + 4, 7).Trim(Chr(34)))
-                        If NumE.Length >= 11 Then
+                        If NumE.Length >= 11 AndAlso msgSrng.Contains("للرقم") Then
 
 
                             AddSmsRep(NumE, msgSentT, msgSrng, nrecSac, 1, msgSentD)
@@ -252,7 +254,7 @@ Partial Public Class frmChargeE
                         If NumE.Length >= 11 Then
 
 
-                            AddSmsRep(NumE, msgSentT, msgSrng, nrecSac, 1, msgSentD)
+                            If msgSrng.Contains("للرقم ") Then AddSmsRep(NumE, msgSentT, msgSrng, nrecSac, 1, msgSentD)
                             Exit For
                         End If
                     End If
@@ -277,7 +279,7 @@ Partial Public Class frmChargeE
                         lblSmsCE.Text = Val(lblSmsCE.Text) + 1
 
                         AddSmsRep("000000", msgSentT, msgSrng, 0, 0, msgSentD)
-                    ElseIf msgSrng.Contains("لا يمكن تنفيذ طبلك في هذا الوقت") Then
+                    ElseIf msgSrng.Contains("لا يمكن تنفيذ طلبك في هذا الوقت") Then
                         txtInfo.Text = msgSrng + vbCrLf + txtInfo.Text
                         lblSmsCE.Text = Val(lblSmsCE.Text) + 1
 
