@@ -105,11 +105,16 @@ Partial Public Class frmChargeS
         End If
         ' Single quotes in text fields are doubled. Val turns a non-numeric code into 0. etype is
         ' always stored as 1.
+        Err.Clear()
         objDataSHN.DatabaseCommand("Insert Into phonebook (ecode,ecomp,telnum,etype ,ename) Values (" & _
                               Val(txtEcode.Text.Trim) & "," & _
                               xType & ",'" & _
                               Replace(txtTelNum.Text.Trim, "'", "''") & "',1,'" & _
                               Replace(txtEname.Text.Trim, "'", "''") & "')")
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "نجم المبيعات")
+            Exit Sub
+        End If
         Tempstr = "تم اضافة الرقم  " & txtTelNum.Text.Trim & " الى العميل " & txtEname.Text.Trim & " بنجاح "
         Call GetClientData()
 
@@ -120,6 +125,7 @@ Partial Public Class frmChargeS
         If txtTelNum.Text.Trim = "" Then Exit Sub
         ' Removes every phonebook row with this number, whatever client it belongs to.
         objDataSHN.DatabaseCommand("delete from phonebook where telnum = '" & Replace(txtTelNum.Text.Trim, "'", "''") & "' ")
+        If Err.Number <> 0 Then Exit Sub
         MsgBox("تم الحذف", MsgBoxStyle.Information, "نجم المبيعات")
     End Sub
 
@@ -173,7 +179,7 @@ Partial Public Class frmChargeS
         objDataSHN.DatabaseCommand("Insert Into okconfnums (etel,etime,edate,ecode,ename,enum,emony,etype,kcode,emonyval,kid) Values ('" & _
                           Replace(txtNumPrev.Text.Trim, "'", "''") & "','" & _
                                    TimeOfDay.TimeOfDay.ToString & "',#" & _
-                                   Date.Today.Date & "#,'" & _
+                                   Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                    "0" & "','" & _
                                    Replace(lblClientName.Text.Trim, "'", "''") & "','" & _
                                    "0" & "'," & _
