@@ -10,7 +10,7 @@ Partial Public Class frmChargeS
     ''' otherwise.
     ''' </summary>
     Private Function chkThisValue(ByVal eeeR As Integer) As Boolean
-        On Error Resume Next
+        On Error GoTo ValueFail
         Dim emonycode As Integer
         If RBM.Checked Then
             emonycode = 1
@@ -26,6 +26,8 @@ Partial Public Class frmChargeS
             MsgBox("قيمة شحن غير مسموحة فى هذة الشركة", MsgBoxStyle.Critical, "نجم المبيعات")
             Return False
         End If
+ValueFail:
+        Return False
     End Function
 
     Private Sub Reset()
@@ -93,7 +95,7 @@ Partial Public Class frmChargeS
     ''' plus one, or 1 when the phonebook is empty.
     ''' </summary>
     Private Function GetNextCode() As Integer
-        On Error Resume Next
+        On Error GoTo 0
         objDataTabletemp = objDataSHN.QueryDatabase("SELECT distinct ecode FROM phonebook order by ecode")
         If objDataTabletemp.Rows.Count - 1 >= 0 Then
             Return Val(objDataTabletemp.Rows(objDataTabletemp.Rows.Count - 1)("ecode")) + 1
@@ -191,7 +193,7 @@ Partial Public Class frmChargeS
     ''' True means the number is already registered; the message names its owner and code.
     ''' </summary>
     Private Function chkNumberFb4(ByVal eeeR As String) As Boolean
-        On Error Resume Next
+        On Error GoTo 0
         objDataTabletemp = objDataSHN.QueryDatabase("SELECT * FROM phonebook where telnum = '" & Replace(eeeR, "'", "''") & "'")
         If objDataTabletemp.Rows.Count > 0 Then
             MsgBox("الرقم موجود من قبل باسم" & objDataTabletemp.Rows(0)("ename") & " كود " & objDataTabletemp.Rows(0)("ecode"), MsgBoxStyle.Critical, "نجم المبيعات")
@@ -256,7 +258,7 @@ Partial Public Class frmChargeS
         ' etime holds the message's own date and time as text, while edate below records the day
         ' it was logged.
         squel &= "'" & Replace(Edate, "'", "''") & " - " & Replace(Etime, "'", "''") & "', "
-        squel &= "#" & Date.Today & "#, "
+        squel &= "#" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, "
         squel &= "'" & Replace(smstxt, "'", "''") & "', "
         squel &= " " & CStr(emony) & " , "
         squel &= " " & CStr(ecompe) & " , "
@@ -264,7 +266,9 @@ Partial Public Class frmChargeS
         squel &= "'" & Replace(Usrname, "'", "''") & "' , "
         squel &= "'" & Replace(eClient, "'", "''") & "' , "
         squel &= "'" & Replace(eeTel, "'", "''") & "') "
+        Err.Clear()
         objDataSHN.DatabaseCommand(CStr(squel))
+        If Err.Number <> 0 Then Exit Sub
         lblSmsC.Text = Val(lblSmsC.Text) + 1
     End Sub
 End Class
