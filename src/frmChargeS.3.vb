@@ -42,7 +42,7 @@ Partial Public Class frmChargeS
         ' etime stores the message's own date and time joined by " - ", while edate is the date of
         ' insertion.
         sqlstr = sqlstr & "'" & Replace(Edate, "'", "''") & " - " & Replace(Etime, "'", "''") & "', "
-        sqlstr = sqlstr & "#" & DateTime.Today & "#, "
+        sqlstr = sqlstr & "#" & DateTime.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, "
         sqlstr = sqlstr & "'" & Replace(smstxt, "'", "''") & "', "
 
         sqlstr = sqlstr & " " & emony & " , "
@@ -57,6 +57,7 @@ Partial Public Class frmChargeS
         sqlstr = sqlstr & "'" & Replace(eeTel, "'", "''") & "') "
 
         objDataSHN.DatabaseCommand(sqlstr)
+        If Err.Number <> 0 Then txtInfo.Text = Err.Description & vbCrLf & txtInfo.Text
     End Sub
     Private Sub AddChrgRep(ByVal eeTel As String, ByVal smstxt As String, ByVal emony As Double, ByVal ecompe As Long)
         On Error Resume Next
@@ -74,7 +75,7 @@ Partial Public Class frmChargeS
         sqlstr = sqlstr & "Values ("
 
         sqlstr = sqlstr & "'" & ETime & "', "
-        sqlstr = sqlstr & "#" & DateTime.Today & "#, "
+        sqlstr = sqlstr & "#" & DateTime.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, "
         sqlstr = sqlstr & "'" & Replace(smstxt, "'", "''") & "', "
 
         sqlstr = sqlstr & " " & emony & " , "
@@ -88,6 +89,7 @@ Partial Public Class frmChargeS
         sqlstr = sqlstr & "'" & Replace(eeTel, "'", "''") & "') "
 
         objDataSHN.DatabaseCommand(sqlstr)
+        If Err.Number <> 0 Then txtInfo.Text = Err.Description & vbCrLf & txtInfo.Text
     End Sub
     Private Sub cLEARaLLSMS(ByVal EPort As SerialPort)
         Dim i As Integer
@@ -146,7 +148,13 @@ Partial Public Class frmChargeS
         ' recognised or not.
         If Msgstr.Length > 6 Then
             i = tmpstr.IndexOf("+CMGR:")
+            Dim isListEntry As Boolean = (i < 0)
+            If isListEntry Then i = tmpstr.IndexOf("+CMGL:")
             tmpstr = tmpstr.Substring(i + 6, (tmpstr.Length - i - 6))
+            If isListEntry Then
+                i = tmpstr.IndexOf(",")
+                tmpstr = tmpstr.Substring(i + 1, (tmpstr.Length - i - 1))
+            End If
 
             ' The header fields are status, number, a skipped third field, then the timestamp. It
             ' is split at its inner comma into date and time, with the time ending at the line
@@ -170,9 +178,10 @@ Partial Public Class frmChargeS
             msgSentT = tmpstr.Substring(0, i).Trim(Chr(34)).Trim
             tmpstr = tmpstr.Substring(i + 1, (tmpstr.Length - i - 1))
 
-            ' The body ends at the blank line before the final OK, and only its first line is
-            ' kept.
+            ' The body ends at the blank line before the final OK, or at the end of the entry, and
+            ' only its first line is kept.
             i = tmpstr.IndexOf(vbCrLf & vbCrLf & "OK")
+            If i < 0 Then i = tmpstr.Length
             msgSrng = tmpstr.Substring(0, i).Trim(Chr(34)).Trim(vbCr).Trim
 
             i = msgSrng.IndexOf(vbCrLf)
@@ -229,7 +238,7 @@ Partial Public Class frmChargeS
                 Dim toPhoneNumber As String
                 Dim toph As Double
                 Dim BalanceM As Double
-                i = msgSrng.IndexOf("To")
+                i = msgSrng.IndexOf("To", System.StringComparison.OrdinalIgnoreCase)
                 toPhoneNumber = msgSrng.Substring(i + 2, 12).Trim
 
                 i = msgSrng.IndexOf("of EGP")
@@ -329,7 +338,7 @@ Partial Public Class frmChargeS
                     toph = GetNumberFromString(msgSrng.Substring(i + 4, 7).Trim(Chr(34)))
                     ' With a number shorter than 11 characters, nothing is recorded and the
                     ' message falls through to the later Arabic checks.
-                    If toPhoneNumber.Length >= 11 Then
+                    If toPhoneNumber.Length >= 11 AndAlso msgSrng.Contains("للرقم") Then
                         AddSmsRep(toPhoneNumber, msgSentT, msgSrng, toph, 1, msgSentD)
                         Return True
                     End If
@@ -354,7 +363,7 @@ Partial Public Class frmChargeS
                     End If
 
                     If toPhoneNumber.Length >= 11 Then
-                        AddSmsRep(toPhoneNumber, msgSentT, msgSrng, toph, 1, msgSentD)
+                        If msgSrng.Contains("للرقم ") Then AddSmsRep(toPhoneNumber, msgSentT, msgSrng, toph, 1, msgSentD)
                         Return True
                     End If
                 End If
@@ -387,7 +396,7 @@ Partial Public Class frmChargeS
                     AddSmsRep("000000", msgSentT, msgSrng, 0, 0, msgSentD)
                     Return True
                 End If
-                If msgSrng.Contains("لا يمكن تنفيذ طبلك في هذا الوقت") Then
+                If msgSrng.Contains("لا يمكن تنفيذ طلبك في هذا الوقت") Then
 
                     txtInfo.Text = msgSrng & vbCrLf & txtInfo.Text
                     lblSmsCE.Text = Val(lblSmsCE.Text) + 1
@@ -503,7 +512,7 @@ Partial Public Class frmChargeS
         ussdstr = "AT+CUSD=1," & Chr(34) & ussdstr & Chr(34) & ",15"
         SPM.WriteLine(ussdstr & vbCr)
         Thread.Sleep(1000)
-        FullStr_30 = SPM.ReadExisting
+        ussdstr = SPM.ReadExisting
 
         Application.DoEvents()
 
@@ -519,6 +528,7 @@ Partial Public Class frmChargeS
                 length_30 = last_30 - start_30
             End If
             i = i + 1
+            If i > teststr.GetUpperBound(0) Then ReDim Preserve teststr(i)
             teststr(i) = FullStr_30.Substring(start_30, length_30).Trim(vbCr).Trim
             If last_30 = -1 Then
                 Exit Do
