@@ -55,6 +55,7 @@ Partial Public Class frmChargeS
             txtInfo.Text = "خطء فى قراءة عدد الرسائل" & ControlChars.CrLf & txtInfo.Text
             Exit Sub
         End If
+        ReDim msgIndexList(ind2)
         '----------------------------------------------------
         For i As Int32 = ind2 - 1 To 0 Step -1
             '----------------------------------------------------
@@ -66,11 +67,12 @@ Partial Public Class frmChargeS
             msgSrng = ""
             '----------------------------------------------------
             SPM.WriteLine("AT+CMGR=" & i.ToString & ControlChars.Cr)
+            bufs = ""
             indm = 0
             Do
                 System.Threading.Thread.Sleep(300)
-                bufs = SPM.ReadExisting
-                If bufs.Contains("+CMGR:") Then
+                bufs &= SPM.ReadExisting
+                If bufs.Contains("+CMGR:") AndAlso bufs.Contains(Chr(13) & Chr(10) & Chr(13) & Chr(10) & "OK") Then
                     msgIndexList(msgDeletedCount) = i
                     msgDeletedCount += 1
                     Exit Do
@@ -80,7 +82,7 @@ Partial Public Class frmChargeS
                 Application.DoEvents()
                 indm += 1
             Loop While indm <= 30
-            If indm >= 30 Then Continue For
+            If indm > 30 Then Continue For
             '----------------------------------------------------
             msgstring = bufs
             If bufs.Length > 6 Then
@@ -132,7 +134,7 @@ Partial Public Class frmChargeS
                         AddSmsRep(MobileNo, msgSentT, msgSrng, NumberSender, 1, msgSentD)
                     End If
                 ElseIf msgSrng.Contains("Recharging of EGP") Then
-                    qq = msgSrng.IndexOf("To")
+                    qq = msgSrng.IndexOf("To", System.StringComparison.OrdinalIgnoreCase)
                     MobileNo = msgSrng.Substring(qq + 2, 12).Trim
                     qq = msgSrng.IndexOf("of EGP")
                     NumberSender = GetNumberFromString(msgSrng.Substring(qq + 6, 6).Trim(Chr(34)))
@@ -200,7 +202,7 @@ Partial Public Class frmChargeS
                     MobileNo = msgSrng.Substring(qq + 6, 11).Trim
                     qq = msgSrng.IndexOf("لشحن")
                     NumberSender = GetNumberFromString(msgSrng.Substring(qq + 4, 7).Trim(Chr(34)))
-                    If MobileNo.Length >= 11 Then
+                    If MobileNo.Length >= 11 AndAlso msgSrng.Contains("للرقم") Then
                         AddSmsRep(MobileNo, msgSentT, msgSrng, NumberSender, 1, msgSentD)
                         Continue For
                     End If
@@ -217,7 +219,7 @@ Partial Public Class frmChargeS
                     End If
                     '-----------------
                     If MobileNo.Length >= 11 Then
-                        AddSmsRep(MobileNo, msgSentT, msgSrng, NumberSender, 1, msgSentD)
+                        If msgSrng.Contains("للرقم ") Then AddSmsRep(MobileNo, msgSentT, msgSrng, NumberSender, 1, msgSentD)
                         Continue For
                     End If
                 ElseIf msgSrng.Contains("تم استقبال مبيعات بمبل") Then
@@ -236,7 +238,7 @@ Partial Public Class frmChargeS
                     txtInfo.Text = msgSrng & ControlChars.CrLf & txtInfo.Text
                     lblSmsCE.Text = Val(lblSmsCE.Text) + 1
                     AddSmsRep("000000", msgSentT, msgSrng, 0, 0, msgSentD)
-                ElseIf msgSrng.Contains("لا يمكن تنفيذ طبلك في هذا الوقت") Then
+                ElseIf msgSrng.Contains("لا يمكن تنفيذ طلبك في هذا الوقت") Then
                     txtInfo.Text = msgSrng & ControlChars.CrLf & txtInfo.Text
                     lblSmsCE.Text = Val(lblSmsCE.Text) + 1
                     AddSmsRep("000000", msgSentT, msgSrng, 0, 0, msgSentD)
