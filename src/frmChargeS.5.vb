@@ -28,16 +28,17 @@ Partial Public Class frmChargeS
             msgSentT = ""
             msgSrng = ""
 
+            bf = ""
             SPM.WriteLine("AT+CMGR=" & mp.ToString() & vbCr)
 
             Dim ST As Integer
             For ST = 0 To 30
                 System.Threading.Thread.Sleep(300)
-                bf = SPM.ReadExisting
+                bf &= SPM.ReadExisting
                 If bf.Contains("+CMTI: ""ME"",") Then
                     chkReadME.Checked = True
                 End If
-                If bf.Contains("+CMGR:") Then
+                If bf.Contains("+CMGR:") AndAlso bf.Contains(vbCrLf & vbCrLf & "OK") Then
                     mgArr(mgArrY) = mp
                     mgArrY += 1
                     GoTo ExtractMsg
@@ -113,7 +114,7 @@ ExtractMsg:
                 ElseIf msgSrng.Contains("Recharging of EGP") Then
 
                     Dim bx As Integer
-                    bx = msgSrng.IndexOf("To")
+                    bx = msgSrng.IndexOf("To", System.StringComparison.OrdinalIgnoreCase)
 
                     Dim vR As String
                     vR = msgSrng.Substring(bx + 2, 12).Trim
@@ -212,7 +213,7 @@ ExtractMsg:
                         Dim Am As Double
                         bx = msgSrng.IndexOf("لشحن")
                         Am = GetNumberFromString(msgSrng.Substring(bx + 4, 7).Trim(Chr(34)))
-                        If Not vR.Length < 11 Then
+                        If Not vR.Length < 11 AndAlso msgSrng.Contains("للرقم") Then
                             AddSmsRep(vR, msgSentT, msgSrng, Am, 1, msgSentD)
                             GoTo Extractend
                         End If
@@ -233,7 +234,7 @@ ExtractMsg:
                             lblBalanceM.Text = BL
                         End If
                         If Not vR.Length < 11 Then
-                            AddSmsRep(vR, msgSentT, msgSrng, Am, 1, msgSentD)
+                            If msgSrng.Contains("للرقم ") Then AddSmsRep(vR, msgSentT, msgSrng, Am, 1, msgSentD)
                             GoTo Extractend
                         End If
                     End If
@@ -262,7 +263,7 @@ ExtractMsg:
                         txtInfo.Text = msgSrng & vbCr & vbLf & txtInfo.Text
                         lblSmsCE.Text = Val(lblSmsCE.Text) + 1
                         AddSmsRep("000000", msgSentT, msgSrng, 0, 0, msgSentD)
-                    ElseIf msgSrng.Contains("لا يمكن تنفيذ طبلك في هذا الوقت") Then
+                    ElseIf msgSrng.Contains("لا يمكن تنفيذ طلبك في هذا الوقت") Then
                         txtInfo.Text = msgSrng & vbCr & vbLf & txtInfo.Text
                         lblSmsCE.Text = Val(lblSmsCE.Text) + 1
                         AddSmsRep("000000", msgSentT, msgSrng, 0, 0, msgSentD)
@@ -332,11 +333,6 @@ Extractend:
             d = bf.Substring(0, ff2)
             msgIndex = Val(d.Trim)
 
-            SPV.WriteLine("AT+CMGD=" & msgIndex.ToString() & vbCr)
-            System.Threading.Thread.Sleep(100)
-            Dim bf2 As String
-            bf2 = SPV.ReadExisting
-
             bf = bf.Substring(ff2 + 1, bf.Length - ff2 - 1)
             ff2 = bf.IndexOf(",")
             msgStat = bf.Substring(0, ff2).Trim(Chr(34)).Trim
@@ -365,6 +361,11 @@ Extractend:
             If Not ff2 < 0 Then
                 msgSrng = msgSrng.Substring(0, ff2).Trim(Chr(34)).Trim.Trim(Chr(34)).Trim.Trim(Chr(13)).Trim
             End If
+            If Err.Number <> 0 Then Return False
+            SPV.WriteLine("AT+CMGD=" & msgIndex.ToString() & vbCr)
+            System.Threading.Thread.Sleep(100)
+            Dim bf2 As String
+            bf2 = SPV.ReadExisting
 
             If msgSrng.Contains("0627064806340643002006390644064900200627064406270646062A064706270621002000300020064A0631062C06490020062706440634062D0646002E") Then
                 txtInfo.Text = "رصيدكم الحالى للشحن على الطاير قد اوشك على الانتهاء" & " 0 " & "يرجى الشحن." & vbCrLf & txtInfo.Text
@@ -409,7 +410,6 @@ Extractend:
 
                 If Not VR.Length < 11 Then
                     AddSmsRep(VR, msgSentT, msgSrng, Am, 2, msgSentD)
-                    lblSmsC.Text = Val(lblSmsC.Text) + 1
                 End If
                 Return True
             ElseIf msgSrng.Contains("صيدك للشحن عالطائر هو") Then
@@ -505,6 +505,7 @@ Extractend:
                 i = mp - p
             End If
             tq += 1
+            If tq > Cpa.GetUpperBound(0) Then ReDim Preserve Cpa(tq)
             Cpa(tq) = bf.Substring(p, i).Trim(Chr(13)).Trim
             If mp = -1 Then
                 Exit Do
@@ -564,6 +565,7 @@ Extract:
                 i = mp - p
             End If
             tq += 1
+            If tq > Cpa.GetUpperBound(0) Then ReDim Preserve Cpa(tq)
             Cpa(tq) = bf.Substring(p, i).Trim(Chr(13)).Trim
             If mp = -1 Then
                 Exit Do
