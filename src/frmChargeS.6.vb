@@ -23,10 +23,6 @@ Partial Public Class frmChargeS
             Dim tmstr As String
             tmstr = tmstr1.Substring(0, pos)
             msgIndex = Val(tmstr.Trim())
-            SPE.WriteLine("AT+CMGD=" + msgIndex.ToString + Chr(13))
-            Thread.Sleep(100)
-            Dim rec As String
-            rec = SP1.ReadExisting()
             tmstr1 = tmstr1.Substring(pos + 1, tmstr1.Length - pos - 1)
             pos = tmstr1.IndexOf(",")
 
@@ -54,22 +50,26 @@ Partial Public Class frmChargeS
             If pos >= 0 Then
                 msgSrng = msgSrng.Substring(0, pos).Trim("""").Trim.Trim("""").Trim(Chr(13)).Trim
             End If
+            If Err.Number <> 0 Then Return False
+            SPE.WriteLine("AT+CMGD=" + msgIndex.ToString + Chr(13))
+            Thread.Sleep(100)
+            Dim rec As String
+            rec = SPE.ReadExisting()
             Dim tmpSng As String
             If msgSrng.Contains("You have recharged") Then
                 pos = msgSrng.IndexOf("EGP to 2")
                 tmpSng = msgSrng.Substring(pos + 8, 11).Trim
                 pos = msgSrng.IndexOf("Balance ")
                 Dim balance As Double
-                balance = GetNumberFromString(msgSrng.Substring(pos + 8, 10).Trim)
+                balance = GetNumberFromString(msgSrng.Substring(pos + 8, Math.Min(10, msgSrng.Length - pos - 8)).Trim)
                 If Val(lblBalanceE.Text) > balance Or Val(lblBalanceE.Text) <= 0 Then
                     lblBalanceE.Text = balance
                 End If
                 pos = msgSrng.IndexOf("recharged")
                 Dim amount As Double
                 amount = GetNumberFromString(msgSrng.Substring(pos + 9, 8).Trim)
-                If tmpSng.Length >= 11 Then
+                If Len(tmpSng) >= 11 Then
                     AddSmsRep(tmpSng, msgSentT, msgSrng, amount, 3, msgSentD)
-                    lblSmsC.Text = Val(lblSmsC.Text) + 1
                 End If
                 Return True
             End If 'msgSrng.
@@ -78,16 +78,15 @@ Partial Public Class frmChargeS
                 tmpSng = msgSrng.Substring(pos + 8, 11).Trim
                 pos = msgSrng.IndexOf("Balance ")
                 Dim balance As Double
-                balance = GetNumberFromString(msgSrng.Substring(pos + 8, 10).Trim)
+                balance = GetNumberFromString(msgSrng.Substring(pos + 8, Math.Min(10, msgSrng.Length - pos - 8)).Trim)
                 If Val(lblBalanceE.Text) > balance Or Val(lblBalanceE.Text) <= 0 Then
                     lblBalanceE.Text = balance
                 End If
                 pos = msgSrng.IndexOf("transfered")
                 Dim amount As Double
                 amount = GetNumberFromString(msgSrng.Substring(pos + 10, 8).Trim(""""))
-                If tmpSng.Length >= 11 Then
+                If Len(tmpSng) >= 11 Then
                     AddSmsRep(tmpSng, msgSentT, msgSrng, amount, 3, msgSentD)
-                    lblSmsC.Text = Val(lblSmsC.Text) + 1
                 End If
                 Return True
             End If 'msgSrng.
@@ -97,7 +96,7 @@ Partial Public Class frmChargeS
                 pos = msgSrng.IndexOf("received ")
                 Dim amount As Double
                 amount = GetNumberFromString(msgSrng.Substring(pos + 9, 8).Trim(""""))
-                If tmpSng.Length >= 10 Then
+                If Len(tmpSng) >= 10 Then
                     AddImpSms(tmpSng, msgSentT, msgSrng, amount, 3, msgSentD)
                 End If
                 Return True
@@ -119,7 +118,7 @@ Partial Public Class frmChargeS
             End If
             If msgSrng.Contains("تم تحويل") Then
                 pos = msgSrng.IndexOf("الى ")
-                tmpSng = msgSrng.Substring(pos + 4, 11).Trim
+                tmpSng = msgSrng.Substring(pos + 5, 11).Trim
                 pos = msgSrng.IndexOf("رصيدك ")
                 Dim balance As Double
                 balance = GetNumberFromString(msgSrng.Substring(pos + 6, 10).Trim)
@@ -129,9 +128,8 @@ Partial Public Class frmChargeS
                 pos = msgSrng.IndexOf("تم تحويل")
                 Dim amount As Double
                 amount = GetNumberFromString(msgSrng.Substring(pos + 8, 8).Trim)
-                If tmpSng.Length >= 11 Then
+                If Len(tmpSng) >= 11 Then
                     AddSmsRep(tmpSng, msgSentT, msgSrng, amount, 3, msgSentD)
-                    lblSmsC.Text = Val(lblSmsC.Text) + 1
                 End If
 
                 Return True
@@ -193,6 +191,7 @@ Partial Public Class frmChargeS
             End If
             ArrMsgIndex += 1
 
+            If ArrMsgIndex > ArrMsg.GetUpperBound(0) Then ReDim Preserve ArrMsg(ArrMsgIndex)
             ArrMsg(ArrMsgIndex) = rec.Substring(Sm1, smlo).Trim(Chr(13)).Trim()
 
             If Sm2 = -1 Then
@@ -201,7 +200,6 @@ Partial Public Class frmChargeS
                 Sm1 = Sm2
             End If
         Loop
-        lblSmsC.Text = Val(lblSmsC.Text) + ArrMsgIndex + 1
         If ArrMsgIndex < 0 Then
             Return
         End If
@@ -266,6 +264,7 @@ Partial Public Class frmChargeS
             txtInfo.Text = "خطء فى قراءة عدد الرسائل" + vbCrLf + txtInfo.Text
             Return
         End If
+        ReDim rec2(msgn)
 
         For mi = msgn - 1 To 0 Step -1
             msgIndex = 0
@@ -275,11 +274,12 @@ Partial Public Class frmChargeS
             msgSentT = ""
             msgSrng = ""
             SPE.WriteLine("AT+CMGR=" + mi.ToString + Chr(13))
+            rec = ""
             For i = 0 To 30
                 Thread.Sleep(300)
-                rec = SPE.ReadExisting()
+                rec &= SPE.ReadExisting()
 
-                If rec.Contains("+CMGR:") Then
+                If rec.Contains("+CMGR:") AndAlso rec.Contains(vbCrLf + vbCrLf + "OK") Then
                     rec2(rec2ind) = mi
                     rec2ind += 1
                     Exit For
@@ -334,16 +334,15 @@ Partial Public Class frmChargeS
 
                         pos = msgSrng.IndexOf("Balance ")
                         Dim balance As Double
-                        balance = GetNumberFromString(msgSrng.Substring(pos + 8, 10).Trim)
+                        balance = GetNumberFromString(msgSrng.Substring(pos + 8, Math.Min(10, msgSrng.Length - pos - 8)).Trim)
                         If Val(lblBalanceE.Text) > balance Or Val(lblBalanceE.Text) <= 0 Then
                             lblBalanceE.Text = balance
                         End If
                         pos = msgSrng.IndexOf("recharged")
                         Dim amount As Double
                         amount = GetNumberFromString(msgSrng.Substring(pos + 9, 8).Trim(""""))
-                        If tmpSng.Length >= 11 Then
+                        If Len(tmpSng) >= 11 Then
                             AddSmsRep(tmpSng, msgSentT, msgSrng, amount, 3, msgSentD)
-                            lblSmsC.Text = Val(lblSmsC.Text) + 1
                         End If
                     ElseIf msgSrng.Contains("You have successfully transfered") Then
                         pos = msgSrng.IndexOf("EGP to 2")
@@ -351,7 +350,7 @@ Partial Public Class frmChargeS
 
                         pos = msgSrng.IndexOf("Balance ")
                         Dim balance As Double
-                        balance = GetNumberFromString(msgSrng.Substring(pos + 8, 10).Trim)
+                        balance = GetNumberFromString(msgSrng.Substring(pos + 8, Math.Min(10, msgSrng.Length - pos - 8)).Trim)
                         If Val(lblBalanceE.Text) > balance Or Val(lblBalanceE.Text) <= 0 Then
                             lblBalanceE.Text = balance
                         End If
@@ -360,9 +359,8 @@ Partial Public Class frmChargeS
 
                         Dim amount As Double
                         amount = GetNumberFromString(msgSrng.Substring(pos + 10, 8).Trim(""""))
-                        If tmpSng.Length >= 11 Then
+                        If Len(tmpSng) >= 11 Then
                             AddSmsRep(tmpSng, msgSentT, msgSrng, amount, 3, msgSentD)
-                            lblSmsC.Text = Val(lblSmsC.Text) + 1
                         End If
 
                     ElseIf msgSrng.Contains("You have successfully received") Then
@@ -373,7 +371,7 @@ Partial Public Class frmChargeS
 
                         Dim amount As Double
                         amount = GetNumberFromString(msgSrng.Substring(pos + 9, 8).Trim(""""))
-                        If tmpSng.Length >= 10 Then
+                        If Len(tmpSng) >= 10 Then
                             AddImpSms(tmpSng, msgSentT, msgSrng, amount, 3, msgSentD)
                         End If
 
@@ -402,9 +400,8 @@ Partial Public Class frmChargeS
                             pos = msgSrng.IndexOf("تم تحويل")
                             Dim amount As Double
                             amount = GetNumberFromString(msgSrng.Substring(pos + 8, 8).Trim(""""))
-                            If tmpSng.Length >= 11 Then
+                            If Len(tmpSng) >= 11 Then
                                 AddSmsRep(tmpSng, msgSentT, msgSrng, amount, 3, msgSentD)
-                                lblSmsC.Text = Val(lblSmsC.Text) + 1
                             End If
                         ElseIf msgSrng.Contains("تم شحن") Then
                             pos = msgSrng.IndexOf("للرقم")
@@ -420,9 +417,8 @@ Partial Public Class frmChargeS
                             pos = msgSrng.IndexOf("تم شحن")
                             Dim amount As Double
                             amount = GetNumberFromString(msgSrng.Substring(pos + 6, 8).Trim)
-                            If tmpSng.Length >= 11 Then
+                            If Len(tmpSng) >= 11 Then
                                 AddSmsRep(tmpSng, msgSentT, msgSrng, amount, 3, msgSentD)
-                                lblSmsC.Text = Val(lblSmsC.Text) + 1
                             End If
                         ElseIf msgSrng.Contains("فشلت") Then
                             txtInfo.Text = msgSrng + vbCrLf + txtInfo.Text
@@ -496,13 +492,14 @@ Partial Public Class frmChargeS
             msgSentT = ""
             msgSrng = ""
             SPE.WriteLine("AT+CMGR=" + mi.ToString + Chr(13))
+            rec = ""
             For i = 0 To 30
                 Thread.Sleep(300)
-                rec = SPE.ReadExisting()
+                rec &= SPE.ReadExisting()
                 If rec.Contains("+CMTI: ""ME"",") Then
                     chkReadME.Checked = True
                 End If
-                If rec.Contains("+CMGR:") Then
+                If rec.Contains("+CMGR:") AndAlso rec.Contains(vbCrLf + vbCrLf + "OK") Then
                     rec2(rec2ind) = mi
                     rec2ind += 1
                     Exit For
@@ -556,16 +553,15 @@ Partial Public Class frmChargeS
                         tmpSng = msgSrng.Substring(pos + 8, 11).Trim
                         pos = msgSrng.IndexOf("Balance ")
                         Dim amount As Double
-                        amount = GetNumberFromString(msgSrng.Substring(pos + 8, 10).Trim(""""))
+                        amount = GetNumberFromString(msgSrng.Substring(pos + 8, Math.Min(10, msgSrng.Length - pos - 8)).Trim(""""))
                         If Val(lblBalanceE.Text) > amount Or Val(lblBalanceE.Text) <= 0 Then
                             lblBalanceE.Text = amount
                         End If
                         pos = msgSrng.IndexOf("recharged")
                         Dim amount1 As Double
                         amount1 = GetNumberFromString(msgSrng.Substring(pos + 9, 8).Trim(""""))
-                        If tmpSng.Length >= 11 Then
+                        If Len(tmpSng) >= 11 Then
                             AddSmsRep(tmpSng, msgSentT, msgSrng, amount1, 3, msgSentD)
-                            lblSmsC.Text = Val(lblSmsC.Text) + 1
                         End If
 
                     ElseIf msgSrng.Contains("You have successfully transfered") Then
@@ -573,7 +569,7 @@ Partial Public Class frmChargeS
                         tmpSng = msgSrng.Substring(pos + 8, 11).Trim
                         pos = msgSrng.IndexOf("Balance ")
                         Dim amount As Double
-                        amount = GetNumberFromString(msgSrng.Substring(pos + 8, 10).Trim)
+                        amount = GetNumberFromString(msgSrng.Substring(pos + 8, Math.Min(10, msgSrng.Length - pos - 8)).Trim)
                         If Val(lblBalanceE.Text) > amount Or Val(lblBalanceE.Text) <= 0 Then
                             lblBalanceE.Text = amount
                         End If
@@ -581,9 +577,8 @@ Partial Public Class frmChargeS
                         pos = msgSrng.IndexOf("transfered")
                         Dim amount1 As Double
                         amount1 = GetNumberFromString(msgSrng.Substring(pos + 10, 8).Trim(""""))
-                        If tmpSng.Length >= 11 Then
+                        If Len(tmpSng) >= 11 Then
                             AddSmsRep(tmpSng, msgSentT, msgSrng, amount1, 3, msgSentD)
-                            lblSmsC.Text = Val(lblSmsC.Text) + 1
                         End If
 
                     ElseIf msgSrng.Contains("You have successfully received") Then
@@ -594,7 +589,7 @@ Partial Public Class frmChargeS
 
                         Dim amount As Double
                         amount = GetNumberFromString(msgSrng.Substring(pos + 9, 8).Trim(""""))
-                        If tmpSng.Length >= 10 Then
+                        If Len(tmpSng) >= 10 Then
                             AddImpSms(tmpSng, msgSentT, msgSrng, amount, 3, msgSentD)
                         End If
 
@@ -623,9 +618,8 @@ Partial Public Class frmChargeS
                             pos = msgSrng.IndexOf("تم تحويل")
                             Dim amount As Double
                             amount = GetNumberFromString(msgSrng.Substring(pos + 8, 8).Trim(""""))
-                            If tmpSng.Length >= 11 Then
+                            If Len(tmpSng) >= 11 Then
                                 AddSmsRep(tmpSng, msgSentT, msgSrng, amount, 3, msgSentD)
-                                lblSmsC.Text = Val(lblSmsC.Text) + 1
                             End If
                         ElseIf msgSrng.Contains("فشلت") Then
                             txtInfo.Text = msgSrng + vbCrLf + txtInfo.Text
