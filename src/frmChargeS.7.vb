@@ -59,7 +59,7 @@ Start:
             comnd = "AT+CUSD=1," & """" & "31" & """" & ",15"
             SPM.WriteLine(comnd & vbCr)
             Thread.Sleep(500)
-        ElseIf rd.Contains("+CUSD:2") Or rd.Contains("+CUSD:4") Then
+        ElseIf rd.Contains("+CUSD:2") Or rd.Contains("+CUSD:4") Or rd.Contains("+CUSD: 2") Or rd.Contains("+CUSD: 4") Then
             txtInfo.Text = "خطء فى الاتصال وجارى تغيير نظام الشبكة" & vbCrLf & txtInfo.Text
             ' This changes the modem's network mode and gives up at once. The transfer is not
             ' resent here, so the operator has to decide whether to retry.
@@ -71,7 +71,7 @@ Start:
             comnd = "AT+CUSD=1," & """" & "31" & """" & ",15"
             SPM.WriteLine(comnd & vbCr)
             Thread.Sleep(500)
-        ElseIf rd.Contains("+CUSD: 0,") Or rd.Contains("+CUSD:5") Then
+        ElseIf rd.Contains("+CUSD: 0,") Or rd.Contains("+CUSD:5") Or rd.Contains("+CUSD: 5,") Then
             If rd.Contains("062A06450020062A06460641064A06") Then
                 lblInfoRet.Text = "تم تنفيذ طلبكم"
                 Return "OK"
@@ -109,7 +109,7 @@ Start:
             lblInfoRet.Text = send
             ' Outcome checks run in order and the first match wins. Any text not listed is treated
             ' as ERROR.
-            If send.Contains(" is being processed") Then
+            If send IsNot Nothing AndAlso send.Contains(" is being processed") Then
                 lblInfoRet.Text = "تم تنفيذ طلبكم"
                 Return "OK"
             ElseIf send.Contains("error occurred while processing") Then
@@ -174,10 +174,10 @@ Start:
         rd = SPM.ReadExisting()
         If rd.Contains("+CMTI: " & """" & "ME" & """" & ",") Then chkReadME.Checked = True
         If Val(txtControl.Text) = 205 And Len(rd) >= 2 Then txtInfo.Text = rd & vbCrLf & txtInfo.Text
-        If rd.Contains("+CUSD:2") Or rd.Contains("+CUSD:4") Then
+        If rd.Contains("+CUSD:2") Or rd.Contains("+CUSD:4") Or rd.Contains("+CUSD: 2") Or rd.Contains("+CUSD: 4") Then
             txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" & vbCrLf & txtInfo.Text
             Return "ERROR"
-        ElseIf rd.Contains("+CUSD: 0,") Or rd.Contains("+CUSD:5") Then
+        ElseIf rd.Contains("+CUSD: 0,") Or rd.Contains("+CUSD:5") Or rd.Contains("+CUSD: 5,") Then
             ' The raw-hex patterns are tested before the text is decoded, so a match here returns
             ' without parsing.
             If rd.Contains("D9775D0E9297E3F5F29C0E4ACF41E272DA7") Then
@@ -293,7 +293,7 @@ Label10:
 
             Dim ConvertedString As String = System.Text.Encoding.BigEndianUnicode.GetString(ConvertedBytes)
             lblInfoRet.Text = ConvertedString
-            If ConvertedString.Contains("تمت العملية بنجاح") Then
+            If ConvertedString IsNot Nothing AndAlso ConvertedString.Contains("تمت العملية بنجاح") Then
                 Return "OK"
             ElseIf ConvertedString.Contains("Insufficient credit") Then
                 txtInfo.Text = "لا يوجد رصيد كافى لتنفيذ العملية" & vbCrLf & txtInfo.Text
@@ -320,7 +320,7 @@ rtnnn:
     ''' </summary>
     Private Function chargeThisEtislatwholesale(ByVal EEnum As String, ByVal EEmony As Double) As String
         On Error Resume Next
-        If EEnum.Trim.Length <> 11 Or publicdic.ChargePassM.Length < 3 Then Return "ERROR"
+        If EEnum.Trim.Length <> 11 Or publicdic.ChargePassE.Length < 3 Then Return "ERROR"
         lblCSNum.Text = EEnum
         lblCSMony.Text = EEmony
         Application.DoEvents()
@@ -372,13 +372,13 @@ Start:
             comnd = "AT+CUSD=1," & """" & "31" & """" & ",15"
             SPE.WriteLine(comnd & vbCr)
             Thread.Sleep(500)
-        ElseIf rd.Contains("+CUSD:2") Or rd.Contains("+CUSD:4") Then
+        ElseIf rd.Contains("+CUSD:2") Or rd.Contains("+CUSD:4") Or rd.Contains("+CUSD: 2") Or rd.Contains("+CUSD: 4") Then
             txtInfo.Text = "خطء فى الاتصال وجارى تغيير نظام الشبكة" & vbCrLf & txtInfo.Text
             SPE.WriteLine("AT^SYSCFG=13,1,3FFFFFFF,2,4" & vbCr)
             Thread.Sleep(300)
             txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" & vbCrLf & txtInfo.Text
             Return "ERROR"
-        ElseIf rd.Contains("+CUSD: 0,") Or rd.Contains("+CUSD:5") Then
+        ElseIf rd.Contains("+CUSD: 0,") Or rd.Contains("+CUSD:5") Or rd.Contains("+CUSD: 5,") Then
             Dim ss As Integer
             If rd.Contains("+CUSD: 0,") Then
                 ss = rd.IndexOf("+CUSD: 0,")
@@ -469,7 +469,8 @@ Startz:
                 comnd = "AT+CUSD=1," & """" & EEnum.Trim & """" & ",15"
                 SPV.WriteLine(comnd & vbCr)
                 Thread.Sleep(1000)
-                GoTo Startz
+                counter = counter + 1
+                If counter <= 40 Then GoTo Startz
             End If
         End If
 
@@ -493,7 +494,7 @@ Startz:
             Else
                 Return "ERROR"
             End If
-        ElseIf rd.Contains("+CUSD:2") Or rd.Contains("+CUSD:4") Then
+        ElseIf rd.Contains("+CUSD:2") Or rd.Contains("+CUSD:4") Or rd.Contains("+CUSD: 2") Or rd.Contains("+CUSD: 4") Then
             txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" & vbCrLf & txtInfo.Text
             Return "ERROR"
         Else
@@ -535,8 +536,8 @@ Start:
         rd = SPV.ReadExisting()
         If rd.Contains("+CMTI: " & """" & "ME" & """" & ",") Then chkReadME.Checked = True
         If Val(txtControl.Text) = 205 And Len(rd) >= 2 Then txtInfo.Text = rd & vbCrLf & txtInfo.Text
-        ' Here the number is rewritten before every resend, and each wait is 1 s with no limit on
-        ' how many prompts are answered.
+        ' Here the number is rewritten before every resend, and each wait is 1 s. Each answered
+        ' prompt counts toward the poll limit.
         If rd.Contains("+CUSD: 1,") Then
             comnd = "AT+CUSD=1," & """" & EEnum.Trim & """" & ",15"
 Startz:
@@ -546,7 +547,8 @@ Startz:
             If rd.Contains("+CMTI: " & """" & "ME" & """" & ",") Then chkReadME.Checked = True
             If rd.Contains("+CUSD: 1,") Then
                 comnd = "AT+CUSD=1," & """" & EEnum.Trim & """" & ",15"
-                GoTo Startz
+                counter = counter + 1
+                If counter <= 40 Then GoTo Startz
             End If
         End If
 
@@ -567,7 +569,7 @@ Startz:
             Else
                 Return "ERROR"
             End If
-        ElseIf rd.Contains("+CUSD:2") Or rd.Contains("+CUSD:4") Then
+        ElseIf rd.Contains("+CUSD:2") Or rd.Contains("+CUSD:4") Or rd.Contains("+CUSD: 2") Or rd.Contains("+CUSD: 4") Then
             txtInfo.Text = "اعد المحاولة مرة اخرى ان لم يصل الرصيد" & vbCrLf & txtInfo.Text
             Return "ERROR"
         Else
