@@ -94,8 +94,8 @@ Partial Public Class frmChargeS
         If lbl.Trim.Length > 2 Then
             ' The delete comes before the modem call, so the request leaves the queue whatever the
             ' outcome. A failure survives only as the FaultDone row written below. The delete
-            ' matches on the number, so every queued row for it is removed.
-            objDataSHN.DatabaseCommand("Delete From okconfnums WHERE etel = '" & QuoteSql(eePass) & "'")
+            ' matches on the number and KID of the row read.
+            objDataSHN.DatabaseCommand("Delete From okconfnums WHERE etel = '" & QuoteSql(eePass) & "' And kid = " & Val(KID))
             Rets = ChargeTONumber(Kcode, etel, emony, CInt(Val(etype)))
             ' This runs before the result is checked, so failed attempts reach it too.
             AddChrgRep(etel, ename, Val(emony), CLng(Val(Kcode)))
@@ -117,7 +117,7 @@ Partial Public Class frmChargeS
             lblC01E.Text = Val(lblC01E.Text) + 1
             ' rsms stores whatever lblInfoRet holds after the charge call. It was cleared at the
             ' start of this sub.
-            objDataSHN.DatabaseCommand("Insert Into FaultDone (ecode,ename,etel,emony,etime,edate,Kcode,enum,rtime,rdate,etype,rsms,sheeft,euser,KID) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & edate & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "', '" & Today & "', #" & Date.Today & "#,  " & Val(etype) & " ,  '" & QuoteSql(lblInfoRet.Text) & "' ,  " & publicdic.CurrSheeft & " ,  '" & QuoteSql(publicdic.Usrname) & "' ,  " & Val(KID) & ")")
+            objDataSHN.DatabaseCommand("Insert Into FaultDone (ecode,ename,etel,emony,etime,edate,Kcode,enum,rtime,rdate,etype,emonyval,rsms,sheeft,euser,KID) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "', '" & TimeOfDay & "', #" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,  " & Val(etype) & " ,  " & Val(emonyval) & " ,  '" & QuoteSql(lblInfoRet.Text) & "' ,  " & publicdic.CurrSheeft & " ,  '" & QuoteSql(publicdic.Usrname) & "' ,  " & Val(KID) & ")")
             Application.DoEvents()
 
         Else
@@ -130,7 +130,7 @@ Partial Public Class frmChargeS
                 txtInfo.Text = "تم تحويل  مبلغ " & emony & "على رقم " & etel & "جملة بنجاح" & vbCrLf & txtInfo.Text
             End If
             Application.DoEvents()
-            objDataSHN.DatabaseCommand("Insert Into chargedone (ecode,ename,etel,emony,etime,edate,Kcode,enum,rtime,rdate,etype,emonyval,sheeft,euser,KID) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & edate & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "', '" & Today & "', #" & Date.Today & "#,  " & Val(etype) & " ,  " & Val(emonyval) & " ,  " & publicdic.CurrSheeft & " ,  '" & QuoteSql(publicdic.Usrname) & "' ,  " & Val(KID) & ")")
+            objDataSHN.DatabaseCommand("Insert Into chargedone (ecode,ename,etel,emony,etime,edate,Kcode,enum,rtime,rdate,etype,emonyval,sheeft,euser,KID) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "', '" & TimeOfDay & "', #" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,  " & Val(etype) & " ,  " & Val(emonyval) & " ,  " & publicdic.CurrSheeft & " ,  '" & QuoteSql(publicdic.Usrname) & "' ,  " & Val(KID) & ")")
             Application.DoEvents()
 
             ' Only the on-screen balance is reduced, and only after a successful charge. Example:
@@ -214,9 +214,9 @@ Partial Public Class frmChargeS
         emonyval = objDataTabletemp.Rows(0).Item("emonyval")
 
         If eflages = 1 Then
-            objDataSHN.DatabaseCommand("Insert Into okconfnums (ecode,ename,etel,emony,etime,edate,Kcode,enum,etype,emonyval,KID) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & edate & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "',  " & Val(etype) & " ,  " & Val(emonyval) & " ,  " & Val(KID) & ")")
+            objDataSHN.DatabaseCommand("Insert Into okconfnums (ecode,ename,etel,emony,etime,edate,Kcode,enum,etype,emonyval,KID) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "',  " & Val(etype) & " ,  " & Val(emonyval) & " ,  " & Val(KID) & ")")
         Else
-            objDataSHN.DatabaseCommand("Insert Into wantednumsDel (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,etype) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & edate & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "',  " & Val(emonyval) & " ,  " & Val(etype) & ")")
+            objDataSHN.DatabaseCommand("Insert Into wantednumsDel (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,etype) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "',  " & Val(emonyval) & " ,  " & Val(etype) & ")")
         End If
         objDataSHN.DatabaseCommand("Delete From FaultDone WHERE kid = " & eePass)
         Application.DoEvents()
@@ -246,9 +246,9 @@ Partial Public Class frmChargeS
         emonyval = objDataTabletemp.Rows(0).Item("emonyval")
 
         If Eflags = 1 Then
-            objDataSHN.DatabaseCommand("Insert Into wantednums (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,etype) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & edate & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "',  " & Val(emonyval) & " ,  " & Val(etype) & ")")
+            objDataSHN.DatabaseCommand("Insert Into wantednums (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,etype) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "',  " & Val(emonyval) & " ,  " & Val(etype) & ")")
         Else
-            objDataSHN.DatabaseCommand("Insert Into wantednumsDel (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,sheeft,euser,etype) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & edate & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "',  " & Val(emonyval) & " ,  " & publicdic.CurrSheeft & " ,  '" & QuoteSql(publicdic.Usrname) & "' ,  " & Val(etype) & ")")
+            objDataSHN.DatabaseCommand("Insert Into wantednumsDel (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,sheeft,euser,etype) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "',  " & Val(emonyval) & " ,  " & publicdic.CurrSheeft & " ,  '" & QuoteSql(publicdic.Usrname) & "' ,  " & Val(etype) & ")")
         End If
         objDataSHN.DatabaseCommand("Delete From okconfnums WHERE kid = " & eePass)
         Application.DoEvents()
@@ -277,7 +277,7 @@ Partial Public Class frmChargeS
         KID = objDataTabletemp.Rows(0).Item("KID")
         emonyval = objDataTabletemp.Rows(0).Item("emonyval")
 
-        objDataSHN.DatabaseCommand("Insert Into wantednumsDel (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,sheeft,euser,etype) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & edate & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "',  " & Val(emonyval) & " ,  " & publicdic.CurrSheeft & " ,  '" & QuoteSql(publicdic.Usrname) & "' ,  " & Val(etype) & ")")
+        objDataSHN.DatabaseCommand("Insert Into wantednumsDel (ecode,ename,etel,emony,etime,edate,Kcode,enum,emonyval,sheeft,euser,etype) Values ('" & QuoteSql(ecode) & "', '" & QuoteSql(ename) & "', '" & QuoteSql(etel) & "',  " & Val(emony) & " , '" & QuoteSql(etime) & "', #" & CDate(edate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#, '" & QuoteSql(Kcode) & "', '" & QuoteSql([enum]) & "',  " & Val(emonyval) & " ,  " & publicdic.CurrSheeft & " ,  '" & QuoteSql(publicdic.Usrname) & "' ,  " & Val(etype) & ")")
         objDataSHN.DatabaseCommand("Delete From wantednums WHERE kid = " & eePass)
         Application.DoEvents()
 
@@ -410,7 +410,7 @@ Partial Public Class frmChargeS
 
         ' The filter is on edate, the request date, not rdate, the attempt date. A request dated
         ' earlier that fails today does not appear.
-        objDataTabletemp = objDataSHN.QueryDatabase("SELECT  * FROM FaultDone where edate = #" & Date.Today & "#")
+        objDataTabletemp = objDataSHN.QueryDatabase("SELECT  * FROM FaultDone where edate = #" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#")
 
         If objDataTabletemp.Rows.Count > 0 Then
 

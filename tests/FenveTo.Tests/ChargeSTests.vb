@@ -87,12 +87,12 @@ Public Class ChargeSTests
     ' Wholesale rows (etype 2, entered on frmAddchargeInTotal) go through the same queue.
     Public Sub WholesaleRowsChargedFromQueue()
         Dim f = Open()
-        For Each row In {New Object() {"01212345678", 50, "1"}, New Object() {"01012345678", 60, "2"}, New Object() {"01112345678", 70, "3"}}
-            Exec("insert into okconfnums (etel, etime, edate, ecode, ename, enum, emony, etype, kcode, emonyval, kid) values (?, '10:00:00', ?, '0', 'shop', '0', ?, 2, ?, ?, 1)", row(0), Date.Today, row(1), row(2), row(1))
+        For Each row In {New Object() {"01212345678", 50, "1", 1}, New Object() {"01012345678", 60, "2", 1}, New Object() {"01112345678", 70, "3", 1}, New Object() {"01212345678", 50, "1", 2}}
+            Exec("insert into okconfnums (etel, etime, edate, ecode, ename, enum, emony, etype, kcode, emonyval, kid) values (?, '10:00:00', ?, '0', 'shop', '0', ?, 2, ?, ?, ?)", row(0), Date.Today, row(1), row(2), row(1), row(3))
         Next
         f.btnReadNums.PerformClick()
         f.btnOKCharge.PerformClick()
-        Check(Query("SELECT * FROM chargedone WHERE etype = 2").Rows.Count = 3 AndAlso Query("SELECT * FROM FaultDone").Rows.Count = 0, "three wholesale rows charged")
+        Check(Query("SELECT * FROM chargedone WHERE etype = 2").Rows.Count = 4 AndAlso Query("SELECT * FROM FaultDone").Rows.Count = 0, "four wholesale rows charged, two for one number")
         Check(Val(f.lblBalanceV.Text) = 940 AndAlso Val(f.lblBalanceE.Text) = 730, "the balances shown drop by the amounts")
     End Sub
 
