@@ -176,7 +176,7 @@ mkfun:
                 TryToConnectThisModem(mTelPort)
                 ' The search stops once all three slots are filled. Extra matching devices after
                 ' that are not probed.
-                If lblM.Text <> "#" And lblE.Text <> "#" And lblV.Text <> "#" Then Exit Sub
+                If lblM.Text <> "#" And lblE.Text <> "#" And lblV.Text <> "#" Then Exit For
             End If
             If CStr(mo.Properties("name").Value).Contains("Vodafone Mobile Broadband Secondary Port Modem (Huawei)") Then
                 userName = CStr(mo.Properties("name").Value)
@@ -187,9 +187,11 @@ mkfun:
                 pureusername = pureusername.Replace(" ", "")
                 mTelPort = pureusername
                 TryToConnectThisModem(mTelPort)
-                If lblM.Text <> "#" And lblE.Text <> "#" And lblV.Text <> "#" Then Exit Sub
+                If lblM.Text <> "#" And lblE.Text <> "#" And lblV.Text <> "#" Then Exit For
             End If
         Next
+        moc.Dispose()
+        mos.Dispose()
         Application.DoEvents()
         If SP1.IsOpen Then SP1.Close()
     End Sub
@@ -418,11 +420,12 @@ stope:
         Dim MsgText As String
         Dim ChrText As String
 
+        rabTex = ""
         ' This polls 16 times at 500 ms, about 8.5 s with the first wait. A reply that arrives
         ' later is lost and the label ends as "#".
         For h = 0 To 15
             System.Threading.Thread.Sleep(500)
-            rabTex = SPV.ReadExisting
+            rabTex = rabTex & SPV.ReadExisting
             If rabTex.Contains("+CUSD: 0,") Then
                 Dim i1 As Integer
 
@@ -430,10 +433,11 @@ stope:
                 ' The reply field starts right after the 9-character "+CUSD: 0," and its opening
                 ' quote, so the offset is 10. The text up to the next comma is the hex payload;
                 ' the part after it is the coding scheme.
-                rabTex = rabTex.Substring(i1 + 10, rabTex.Length - i1 - 10).Trim.Trim("o").Trim(vbCr).Trim(vbCrLf).Trim
+                Dim reply As String = rabTex.Substring(i1 + 10, rabTex.Length - i1 - 10).Trim.Trim("o").Trim(vbCr).Trim(vbCrLf).Trim
 
-                i1 = rabTex.IndexOf(",")
-                MsgText = rabTex.Substring(0, i1).Trim.Trim(""""c).Trim(","c).Trim(""""c)
+                i1 = reply.IndexOf(",")
+                If i1 < 0 Then Continue For
+                MsgText = reply.Substring(0, i1).Trim.Trim(""""c).Trim(","c).Trim(""""c)
 
                 Dim byteArr As Byte() = publicdic.StrToByteArray(MsgText.Trim(""""c).Trim(","c).Trim(""""c))
                 Dim cd As Double
@@ -444,7 +448,7 @@ stope:
 
                 If ChrText.Contains("لا يمكن اتمام طلبكم") Then
                     txtInfo.Text = "الشحن على الطاير متوقف الان" & vbCrLf & txtInfo.Text
-                    Exit Sub
+                    Exit For
                 End If
 
                 If ChrText.Contains("eTopUP:") Then
@@ -473,7 +477,7 @@ stope:
             End If
             If rabTex.Contains("+CUSD: 2") Then
                 txtInfo.Text = "خطء فى الاتصال وجارى تغيير نظام الشبكة" & vbCrLf & txtInfo.Text
-                SPE.WriteLine("AT^SYSCFG=13,1,3FFFFFFF,2,4" & vbCr)
+                SPV.WriteLine("AT^SYSCFG=13,1,3FFFFFFF,2,4" & vbCr)
                 System.Threading.Thread.Sleep(300)
                 txtInfo.Text = "اعد المحاولة مرة اخرى " & vbCrLf & txtInfo.Text
                 Exit For
@@ -519,24 +523,26 @@ stope:
         Dim MsgText As String
         Dim ChrText As String
 
+        rabTex = ""
         For i = 0 To 15
             System.Threading.Thread.Sleep(500)
-            rabTex = SPE.ReadExisting
+            rabTex = rabTex & SPE.ReadExisting
             If rabTex.Contains("+CUSD: 0,") Then
                 Dim i1 As Integer
 
                 i1 = rabTex.IndexOf("+CUSD: 0,")
-                rabTex = rabTex.Substring(i1 + 10, rabTex.Length - i1 - 10).Trim.Trim("o").Trim(vbCr).Trim(vbCrLf).Trim
+                Dim reply As String = rabTex.Substring(i1 + 10, rabTex.Length - i1 - 10).Trim.Trim("o").Trim(vbCr).Trim(vbCrLf).Trim
 
-                i1 = rabTex.IndexOf(",")
-                MsgText = rabTex.Substring(0, i1).Trim.Trim(""""c).Trim(","c).Trim(""""c)
+                i1 = reply.IndexOf(",")
+                If i1 < 0 Then Continue For
+                MsgText = reply.Substring(0, i1).Trim.Trim(""""c).Trim(","c).Trim(""""c)
 
                 ' This reply is matched on its raw hex payload, before any conversion, and ends
-                ' the query without touching lblBalanceE.
+                ' the polling loop, so lblBalanceE is set to "#" after it.
                 If MsgText.Contains("D5E99438D4819C6F90BC0C67E74166F9BB0D2A4E9B4517") Then
                     txtInfo.Text = "USSDC: No reply from ESME" & vbCrLf & txtInfo.Text
                     lblInfoRet.Text = "USSDC: No reply from ESME"
-                    Exit Sub
+                    Exit For
                 End If
 
                 Dim byteArr As Byte() = publicdic.StrToByteArray(MsgText.Trim(""""c).Trim(","c).Trim(""""c))
