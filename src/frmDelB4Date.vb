@@ -8,11 +8,12 @@ Public Class frmDelB4Date
     Private Sub Reset()
         On Error Resume Next
         objDataSHN = New CData(Application.StartupPath & "\" & "data\mainshahn.tornetra")
+        If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
     Private Sub DelFromTable(ByVal eeTable As String)
         ' Deletes rows whose edate is strictly before the chosen day, so rows dated on that day
         ' stay. Value.Date drops the picker's time part.
-        objDataSHN.DatabaseCommand("Delete From " & eeTable & " WHERE edate < #" & BDate.Value.Date & "#")
+        objDataSHN.DatabaseCommand("Delete From " & eeTable & " WHERE edate < #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#")
     End Sub
     Private Sub frmDelB4Date_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call Reset()
@@ -22,6 +23,7 @@ Public Class frmDelB4Date
 
     Private Sub btnEdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdate.Click
         Dim x As Int32
+        If objDataSHN Is Nothing Then Exit Sub
         ' There are two separate Yes/No prompts, and No at either one leaves before anything is
         ' written.
         x = MsgBox("هل انت متأكد انك تريد حذف البيانات من البرنامج قبل التاريخ " & vbCrLf & BDate.Value, MsgBoxStyle.Question + MsgBoxStyle.YesNo)
@@ -30,7 +32,7 @@ Public Class frmDelB4Date
         If x = vbNo Then Exit Sub
         ' The log row is written before any delete and records the user and the cut-off date.
         objDataSHN.DatabaseCommand("Insert Into DALog (edate,etime,euser,f1) Values (" & _
-                                   "#" & Date.Today & "#,'" & _
+                                   "#" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#,'" & _
                                    TimeOfDay.TimeOfDay.ToString & "','" & Replace(Usrname, "'", "''") & "','" & BDate.Value & "')")
         ' Progress values are fixed steps. DoEvents lets the bar repaint between the blocking
         ' deletes.
