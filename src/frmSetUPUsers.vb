@@ -110,6 +110,7 @@ L0:
             MsgBox("كلمة المرور يجب ان تكون اربعة ارقام او حروف", vbCritical)
             Exit Sub
         End If
+        If chkNumberFb4(txtName.Text.Trim) Then Exit Sub
         ADDNewID()
         LoadAllUsers()
     End Sub
