@@ -27,9 +27,9 @@ Public Class frmSumary
         Dim wherecconnd As String
         ' val(kcode) compares kcode by its numeric value, so a stored "01" still matches 1.
         wherecconnd = " and etype = 1  and val(kcode) = 1 "
-        ' Value.Date drops the time part. The date is written into the SQL as text in the
-        ' machine's current date format, between # marks.
-        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony) ,sum(emonyval) FROM chargedone where  edate = #" & CDate(BDate.Value.Date) & "#  " & wherecconnd & "")
+        ' Value.Date drops the time part. The date is written into the SQL as month-first
+        ' text, between # marks.
+        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony) ,sum(emonyval) FROM chargedone where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  " & wherecconnd & "")
         If objDataTabletemp.Rows.Count > 0 Then
             ' SUM over no matching rows gives one row holding NULL. Assigning that to Text raises
             ' an error, which On Error Resume Next skips. The box then keeps the blank from
@@ -41,7 +41,7 @@ Public Class frmSumary
             Application.DoEvents()
         End If
         wherecconnd = " and etype = 2  and val(kcode) = 1 "
-        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony) ,sum(emonyval) FROM chargedone where  edate = #" & CDate(BDate.Value.Date) & "#  " & wherecconnd & "")
+        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony) ,sum(emonyval) FROM chargedone where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  " & wherecconnd & "")
         If objDataTabletemp.Rows.Count > 0 Then
             txtWM.Text = objDataTabletemp.Rows(0).Item(0)
             txtWM2.Text = objDataTabletemp.Rows(0).Item(1)
@@ -60,19 +60,19 @@ Public Class frmSumary
         On Error Resume Next
         Dim wherecconnd As String
         wherecconnd = " and ecomp = 1 "
-        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony)  FROM ImpSms where  edate = #" & CDate(BDate.Value.Date) & "#  " & wherecconnd & "")
+        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony)  FROM ImpSms where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  " & wherecconnd & "")
         If objDataTabletemp.Rows.Count > 0 Then
             txtTMB.Text = objDataTabletemp.Rows(0).Item(0)
             Application.DoEvents()
         End If
         wherecconnd = " and ecomp = 2 "
-        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony)  FROM ImpSms where  edate = #" & CDate(BDate.Value.Date) & "#  " & wherecconnd & "")
+        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony)  FROM ImpSms where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  " & wherecconnd & "")
         If objDataTabletemp.Rows.Count > 0 Then
             txtTVB.Text = objDataTabletemp.Rows(0).Item(0)
             Application.DoEvents()
         End If
         wherecconnd = " and ecomp = 3 "
-        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony)  FROM ImpSms where  edate = #" & CDate(BDate.Value.Date) & "#  " & wherecconnd & "")
+        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony)  FROM ImpSms where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  " & wherecconnd & "")
         If objDataTabletemp.Rows.Count > 0 Then
             txtTEB.Text = objDataTabletemp.Rows(0).Item(0)
             Application.DoEvents()
@@ -84,14 +84,14 @@ Public Class frmSumary
         On Error Resume Next
         Dim wherecconnd As String
         wherecconnd = " and etype = 1  and val(kcode) = 2 "
-        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony),sum(emonyval) FROM chargedone where  edate = #" & CDate(BDate.Value.Date) & "#  " & wherecconnd & "")
+        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony),sum(emonyval) FROM chargedone where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  " & wherecconnd & "")
         If objDataTabletemp.Rows.Count > 0 Then
             txtSV.Text = objDataTabletemp.Rows(0).Item(0)
             txtSV2.Text = objDataTabletemp.Rows(0).Item(1)
             Application.DoEvents()
         End If
         wherecconnd = " and etype = 2  and val(kcode) = 2 "
-        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony) ,sum(emonyval) FROM chargedone where  edate = #" & CDate(BDate.Value.Date) & "#  " & wherecconnd & "")
+        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony) ,sum(emonyval) FROM chargedone where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  " & wherecconnd & "")
         If objDataTabletemp.Rows.Count > 0 Then
             txtWV.Text = objDataTabletemp.Rows(0).Item(0)
             txtWV2.Text = objDataTabletemp.Rows(0).Item(1)
@@ -106,14 +106,14 @@ Public Class frmSumary
         On Error Resume Next
         Dim wherecconnd As String
         wherecconnd = " and etype = 1  and val(kcode) = 3 "
-        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony),sum(emonyval) FROM chargedone where  edate = #" & CDate(BDate.Value.Date) & "#  " & wherecconnd & "")
+        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony),sum(emonyval) FROM chargedone where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  " & wherecconnd & "")
         If objDataTabletemp.Rows.Count > 0 Then
             txtSE.Text = objDataTabletemp.Rows(0).Item(0)
             txtSE2.Text = objDataTabletemp.Rows(0).Item(1)
             Application.DoEvents()
         End If
         wherecconnd = " and etype = 2  and val(kcode) = 3 "
-        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony),sum(emonyval) FROM chargedone where  edate = #" & CDate(BDate.Value.Date) & "#  " & wherecconnd & "")
+        objDataTabletemp = objData.QueryDatabase("SELECT sum(emony),sum(emonyval) FROM chargedone where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#  " & wherecconnd & "")
         If objDataTabletemp.Rows.Count > 0 Then
             txtWE.Text = objDataTabletemp.Rows(0).Item(0)
             txtWE2.Text = objDataTabletemp.Rows(0).Item(1)
