@@ -112,17 +112,18 @@ Public Class frmanlyser03
 
         End If
 
+        objDataTabletemp = New DataTable
         If eflage = 1 Then
             objDataTabletemp = objData.QueryDatabase("SELECT * FROM FaultDone where  etel =  '" & Replace(eeDB, "'", "''") & "' " & strsql & "  order by rid")
         ElseIf eflage = 2 Then
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM FaultDone where  edate = #" & CStr(BDate.Value.Date) & "#  " & strsql & "  order by rid")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM FaultDone where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#  " & strsql & "  order by rid")
         ElseIf eflage = 4 Then
             objDataTabletemp = objData.QueryDatabase("SELECT * FROM FaultDone where  etel like  '" & Replace(eeDB, "'", "''") & "' " & strsql & "  order by rid")
         ElseIf eflage = 5 Then
             ' The amount is written with the invariant culture so the SQL always gets a dot
             ' decimal. For example, "12.5" is sent as 12.5 and not "12,5". Val turns non-numeric
             ' text into 0.
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM FaultDone where  edate = #" & CStr(BDate.Value.Date) & "#  and emony = " & Val(eeDB).ToString(Globalization.CultureInfo.InvariantCulture) & strsql & "  order by rid")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM FaultDone where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#  and emony = " & Val(eeDB).ToString(Globalization.CultureInfo.InvariantCulture) & strsql & "  order by rid")
         ElseIf eflage = 6 Then
             ' Val reads only the leading number, so "3x" searches shift 3 and "abc" searches shift
             ' 0.
@@ -140,7 +141,7 @@ Public Class frmanlyser03
                 objNewRow.Item(3) = Val(objDataTabletemp.Rows(i).Item("emony"))
                 ' The total is rebuilt by reading the label back through Val, so it depends on the
                 ' reset to "0" before the loop. For example, amounts 10 and 25 give "35".
-                lblMony.Text = CStr(Val(lblMony.Text) + Val(objDataTabletemp.Rows(i).Item("emony")))
+                lblMony.Text = (Val(lblMony.Text) + Val(objDataTabletemp.Rows(i).Item("emony"))).ToString(Globalization.CultureInfo.InvariantCulture)
 
                 ' A kcode outside 1 to 3 leaves the carrier cell empty, and that row then gets no
                 ' text colour below.
@@ -341,6 +342,7 @@ Public Class frmanlyser03
         End If
 
         oBook.Close()
+        oExcel.Quit()
 
         ' Release object references.
         releaseObject(oExcel)

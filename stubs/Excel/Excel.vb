@@ -3,8 +3,8 @@
 ' its ProgId (Mono's CreateObject takes a class of the calling program whose ProgId fits). It has
 ' only what frmAnalyser, frmAnalyser2, frmanlyser03 and frmAnalyser4 call, late-bound:
 ' Workbooks.Open(template), DisplayAlerts, Worksheets("Sheet1"), Range("A1").Value = text,
-' SaveAs(file) and Close(). NPOI (HSSF) does the work: the template .xls is read, the cells given
-' are written as text, and the workbook is saved as an .xls under the new name.
+' SaveAs(file), Close() and Quit(). NPOI (HSSF) does the work: the template .xls is read, the
+' cells given are written as text, and the workbook is saved as an .xls under the new name.
 Imports NPOI.HSSF.UserModel
 Imports NPOI.SS.Util
 
@@ -14,6 +14,10 @@ Namespace Excel
     Public Class Application
         Public Property DisplayAlerts As Boolean = True
         Public ReadOnly Property Workbooks As New Workbooks
+
+        ' Nothing runs apart from this program, so there is nothing to end.
+        Public Sub Quit()
+        End Sub
     End Class
 
     Public Class Workbooks
