@@ -40,16 +40,17 @@ Public Class frmImpSms
             xss = " and ecomp = 3 "
         End If
 
+        objDataTabletemp = New DataTable
         If eflage = 1 Then
             objDataTabletemp = objData.QueryDatabase("SELECT * FROM ImpSms where  telnum =  '" & eeDB.Replace("'", "''") & "' " & xss & "  order by eid")
         ElseIf eflage = 2 Then
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM ImpSms where  edate = #" & BDate.Value.Date & "#  " & xss & "  order by eid")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM ImpSms where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#  " & xss & "  order by eid")
         ElseIf eflage = 4 Then
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM ImpSms where  telnum like  '" & eeDB.Replace("'", "''") & "' " & xss & "  order by eid")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM ImpSms where  telnum like  '*" & eeDB.Replace("'", "''") & "*' " & xss & "  order by eid")
         ElseIf eflage = 5 Then
             ' Val turns non-numeric text into 0, e.g. Val("12abc") = 12 and Val("abc") = 0, so bad
             ' input searches for 0 rather than failing.
-            objDataTabletemp = objData.QueryDatabase("SELECT * FROM ImpSms where  edate = #" & BDate.Value.Date & "#  and emony = " & Val(eeDB) & xss & "  order by eid")
+            objDataTabletemp = objData.QueryDatabase("SELECT * FROM ImpSms where  edate = #" & BDate.Value.Date.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#  and emony = " & Val(eeDB).ToString(Globalization.CultureInfo.InvariantCulture) & xss & "  order by eid")
         ElseIf eflage = 6 Then
             objDataTabletemp = objData.QueryDatabase("SELECT * FROM ImpSms where  sheeft = " & Val(eeDB) & xss & "  order by eid")
         End If

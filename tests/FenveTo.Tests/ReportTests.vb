@@ -40,6 +40,9 @@ Public Class ReportTests
     Public Sub PurchaseMessagesSearch()
         Dim shown = Searches(OpenReport("ImpSms", Messages, "btnImpSms"), "30")
         Check(shown = FoundAll, "purchases by date, number, amount, shift: " & shown)
+        Forms.frmImpSms.txtTelNum.Text = C.Substring(3, 6)
+        Forms.frmImpSms.btnTelNum.PerformClick()
+        Check(Forms.frmImpSms.lblC01.Text = "1", "a part of a number finds it")
     End Sub
 
     Public Sub SummaryTotalsByDateAndShift()
