@@ -53,7 +53,7 @@ Module publicdic
 
     Public Function Encode7Bit(ByVal Content As String) As String
         Dim Chars() As Char = Content.ToCharArray
-        Dim Bits7Text As String
+        Dim Bits7Text As String = ""
         Dim Bit7 As String
         Dim i As Integer
 
@@ -85,7 +85,7 @@ Module publicdic
             BinaryCode = BinaryCode & ByteToBinary(Val("&H" & str7BitCodeInverted.Substring(i, 2)))
         Next
 
-        Dim TotalCharCount As Integer = CInt(BinaryCode.Length / 7)
+        Dim TotalCharCount As Integer = CInt(Math.Ceiling(BinaryCode.Length / 7))
         Dim Chars7Bit As String
         For i As Integer = 1 To TotalCharCount - 1
             Dim CharCode As Integer = BinaryToInt(BinaryCode.Substring(BinaryCode.Length - i * 7, 7))
@@ -166,7 +166,7 @@ Module publicdic
 
     Public Function StrToByteArray(ByVal str As String) As Byte()
         Dim Bytes(10000) As Byte
-        ReDim Bytes(((str.Length - 1) / 2))
+        ReDim Bytes(((str.Length - 1) \ 2))
         For i As Integer = 0 To str.Length - 1 Step 2
             Bytes(i / 2) = Byte.Parse(str.Substring(i, 2), Globalization.NumberStyles.HexNumber)
         Next
