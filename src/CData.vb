@@ -1,7 +1,7 @@
 ' CData: the program's data class over the one data file, data\mainshahn.tornetra.
 ' Stand-in note: the Access (Jet) engine this class was written for can't be had on this machine,
 ' so SQLite through Mono.Data.Sqlite stands in for it. The forms send Access SQL as they always did;
-' this class makes it run: #date# literals in the current culture, LIKE with * and ?, val(...),
+' this class makes it run: #date# literals read as Access reads them, LIKE with * and ?, val(...),
 ' and paths written with backslashes. Columns declared DATETIME come back as System.DateTime.
 Imports Mono.Data.Sqlite
 Imports System.Text
@@ -83,13 +83,13 @@ Public Class CData
         Return result.ToString
     End Function
 
-    ' The literal was written from a Date in the current culture; ISO text is taken too.
+    ' As Access does: month first (or ISO yyyy-MM-dd) whatever the culture; text that is no date
+    ' that way, such as 17/12/2026, is read in the current culture.
     Private Function ParseDate(ByVal text As String) As Date
         Dim d As Date
         text = text.Trim
-        If Date.TryParse(text, CultureInfo.CurrentCulture, DateTimeStyles.None, d) Then Return d
         If Date.TryParse(text, CultureInfo.InvariantCulture, DateTimeStyles.None, d) Then Return d
-        Return Date.Parse(text, CultureInfo.GetCultureInfo("en-US"))
+        Return Date.Parse(text, CultureInfo.CurrentCulture)
     End Function
 
     ' One stored form for every date, so that edate = #d# matches what was written.

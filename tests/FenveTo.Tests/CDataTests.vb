@@ -1,4 +1,4 @@
-' CData takes the Access SQL the forms send: #date# literals in the current culture and LIKE with *.
+' CData takes the Access SQL the forms send: #date# literals month first whatever the culture, and LIKE with *.
 Imports System.Globalization
 Imports System.Threading
 
@@ -9,12 +9,12 @@ Public Class CDataTests
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
         Try
             Dim data As New CData(Application.StartupPath & "\data\mainshahn.tornetra")
-            data.DatabaseCommand("Insert Into DALog (edate,etime,euser,f1) Values (#" & New Date(2026, 3, 4) & "#,'10:00:00','a','x')")
-            data.DatabaseCommand("Insert Into DALog (edate,etime,euser,f1) Values (#" & New Date(2026, 4, 3) & "#,'10:00:00','b','x')")
-            Dim rows As DataTable = data.QueryDatabase("SELECT * FROM DALog WHERE edate = #" & New Date(2026, 3, 4) & "#")
+            data.DatabaseCommand("Insert Into DALog (edate,etime,euser,f1) Values (#" & New Date(2026, 3, 4).ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#,'10:00:00','a','x')")
+            data.DatabaseCommand("Insert Into DALog (edate,etime,euser,f1) Values (#" & New Date(2026, 4, 3).ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#,'10:00:00','b','x')")
+            Dim rows As DataTable = data.QueryDatabase("SELECT * FROM DALog WHERE edate = #" & New Date(2026, 3, 4).ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#")
             Check(rows.Rows.Count = 1 AndAlso rows.Rows(0)("euser") = "a", "the row of 4 March only")
             Check(rows.Rows(0)("edate") = New Date(2026, 3, 4), "the date comes back as a Date")
-            Check(data.QueryDatabase("SELECT * FROM DALog WHERE edate < #" & New Date(2026, 4, 1) & "#").Rows.Count = 1, "a range compares dates")
+            Check(data.QueryDatabase("SELECT * FROM DALog WHERE edate < #" & New Date(2026, 4, 1).ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#").Rows.Count = 1, "a range compares dates")
         Finally
             Thread.CurrentThread.CurrentCulture = culture
         End Try
