@@ -183,7 +183,7 @@ Partial Class frmAnalyser
         '
         'SFD
         '
-        Me.SFD.DefaultExt = "*.jpg"
+        Me.SFD.DefaultExt = "xls"
         '
         'btnExp1
         '

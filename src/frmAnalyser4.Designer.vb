@@ -123,7 +123,7 @@ Partial Class frmAnalyser4
         '
         'SFD
         '
-        Me.SFD.DefaultExt = "*.jpg"
+        Me.SFD.DefaultExt = "xls"
         '
         'Label3
         '

@@ -49,7 +49,7 @@ Partial Class frmanlyser03
         '
         'SFD
         '
-        Me.SFD.DefaultExt = "*.jpg"
+        Me.SFD.DefaultExt = "xls"
         '
         'lblMony
         '
