@@ -53,7 +53,8 @@ Public Module Runner
     End Function
 
     ' Disposes every form the test opened and forgets the default instances. Their closing and
-    ' disposed handlers are taken off first: frmMain's and frmSetup's run End.
+    ' disposed handlers are taken off first: frmMain's and frmSetup's run End. Their timers are
+    ' disposed too, as frmChargeS never disposes the container that holds its Timer1.
     Private Sub CloseAll()
         Dim forms As Object = GetType(FenveTo.CData).Assembly.GetType("FenveTo.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
         For Each f As FieldInfo In forms.GetType.GetFields(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
@@ -63,6 +64,9 @@ Public Module Runner
                 For Each key As String In {"ClosedEvent", "ClosingEvent", "FormClosingEvent", "FormClosedEvent", "EventDisposed"}
                     Dim k As Object = If(GetType(Form).GetField(key, BindingFlags.Static Or BindingFlags.NonPublic), GetType(ComponentModel.Component).GetField(key, BindingFlags.Static Or BindingFlags.NonPublic)).GetValue(Nothing)
                     If events(k) IsNot Nothing Then events.RemoveHandler(k, events(k))
+                Next
+                For Each t As FieldInfo In form.GetType.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(Timer))
+                    CType(t.GetValue(form), Timer)?.Dispose()
                 Next
                 form.Dispose()
                 f.SetValue(forms, Nothing)
