@@ -557,8 +557,8 @@ L0:
         Application.DoEvents()
         Thread.Sleep(300)
         S2A = SP1.ReadExisting
-        ' Contains matches these digits anywhere in the reply, not only at the start of the IMSI.
-        If S2A.Contains("60201") Then ''This is the Modem for MobiNil
+        ' The code must begin a line of the reply, so it is matched only at the start of the IMSI.
+        If ImsiStartsWith(S2A, "60201") Then ''This is the Modem for MobiNil
 
             lblM.Text = PortN
             lblmLogo.Visible = True
@@ -578,7 +578,7 @@ L0:
                     PM.Value = Val(kk)
                 End If
             End If
-        ElseIf S2A.Contains("60203") Then ''This is the Modem for Etislat
+        ElseIf ImsiStartsWith(S2A, "60203") Then ''This is the Modem for Etislat
             lblE.Text = PortN
             lbleLogo.Visible = True
             lblE.Visible = True
@@ -597,7 +597,7 @@ L0:
                     PE.Value = Val(kk)
                 End If
             End If
-        ElseIf S2A.Contains("60202") Then ''This is the Modem for Vodafone
+        ElseIf ImsiStartsWith(S2A, "60202") Then ''This is the Modem for Vodafone
             lblV.Text = PortN
             lblvLogo.Visible = True
             lblV.Visible = True

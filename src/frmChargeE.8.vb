@@ -272,13 +272,6 @@ Partial Public Class frmChargeE
         End If
     End Sub
 
-    Private Function ImsiStartsWith(ByVal Answer As String, ByVal Code As String) As Boolean
-        For Each L As String In Answer.Split(New Char() {Chr(13), Chr(10)}, StringSplitOptions.RemoveEmptyEntries)
-            If L.Trim().StartsWith(Code) Then Return True
-        Next
-        Return False
-    End Function
-
     Private Sub TryToConnectThisModem(ByVal Eport As String)
         ' Any failure, such as a missing or busy port, jumps to the close below. The labels then
         ' stay "#".

@@ -231,7 +231,7 @@ mkfun:
         ' AT+CIMI returns the SIM's IMSI. Its first five digits pick the slot: 60201 goes to M,
         ' 60203 to E and 60202 to V. A port whose reply matches none of them is closed and left
         ' unassigned.
-        If rably.Contains("60201") Then
+        If ImsiStartsWith(rably, "60201") Then
             lblM.Text = userName
             lblmLogo.Visible = True
             lblM.Visible = True
@@ -254,7 +254,7 @@ mkfun:
             Exit Sub
         End If
 
-        If rably.Contains("60203") Then
+        If ImsiStartsWith(rably, "60203") Then
             lblE.Text = userName
             lbleLogo.Visible = True
             lblE.Visible = True
@@ -274,7 +274,7 @@ mkfun:
             Exit Sub
         End If
 
-        If rably.Contains("60202") Then
+        If ImsiStartsWith(rably, "60202") Then
             lblV.Text = userName
             lblvLogo.Visible = True
             lblV.Visible = True

@@ -204,4 +204,12 @@ Module publicdic
         Return checksum.ToString("X2")
     End Function
 
+    ' True when a line of the AT+CIMI answer begins with the network code, e.g. 60201.
+    Public Function ImsiStartsWith(ByVal Answer As String, ByVal Code As String) As Boolean
+        For Each L As String In Answer.Split(New Char() {Chr(13), Chr(10)}, StringSplitOptions.RemoveEmptyEntries)
+            If L.Trim().StartsWith(Code) Then Return True
+        Next
+        Return False
+    End Function
+
 End Module
