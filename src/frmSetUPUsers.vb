@@ -35,7 +35,7 @@ Public Class frmSetUPUsers
             CK01X.Checked = objDataTabletemp.Rows(0)("f11")
         End If
     End Sub
-    Private Function chkNumberFb4(ByVal eeeR As String) As Boolean
+    Private Function chkNameFb4(ByVal eeeR As String) As Boolean
         On Error Resume Next
         objDataTabletemp = objData.QueryDatabase("SELECT * FROM Eusers where ename = '" & Replace(eeeR, "'", "''") & "'")
         If objDataTabletemp.Rows.Count > 0 Then
@@ -110,7 +110,7 @@ L0:
             MsgBox("كلمة المرور يجب ان تكون اربعة ارقام او حروف", vbCritical)
             Exit Sub
         End If
-        If chkNumberFb4(txtName.Text.Trim) Then Exit Sub
+        If chkNameFb4(txtName.Text.Trim) Then Exit Sub
         ADDNewID()
         LoadAllUsers()
     End Sub
