@@ -110,9 +110,9 @@ Partial Public Class frmCharge
         newtable.Columns.Add("رقم الفاتورة")
         newtable.Columns.Add("مسلسل")
         newtable.Columns.Add("رد الشركة")
-        ' Only failures dated today are listed. Date.Today goes into the #...# date literal in the
-        ' current culture's text form.
-        objDataTabletemp = objDataSHN.QueryDatabase("SELECT  * FROM FaultDone where edate = #" & Date.Today & "#")
+        ' Only failures dated today are listed. Date.Today goes into the #...# date literal in
+        ' month/day/year form, independent of the current culture.
+        objDataTabletemp = objDataSHN.QueryDatabase("SELECT  * FROM FaultDone where edate = #" & Date.Today.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#")
         If objDataTabletemp.Rows.Count > 0 Then
             For i = 0 To objDataTabletemp.Rows.Count - 1
                 Dim newrow As DataRow = newtable.NewRow
@@ -492,7 +492,7 @@ L0:
                 TryToConnectThisModem(TempStr)
                 ' Stops scanning once all three carriers have a port.
                 If lblM.Text <> "#" And lblE.Text <> "#" And lblV.Text <> "#" Then
-                    Exit Sub
+                    Exit For
                 End If
             End If
             ' Vodafone-branded Huawei sticks list under this name instead of the generic one
@@ -506,10 +506,11 @@ L0:
                 TempStr = TempStr.Replace(" ", "")
                 TryToConnectThisModem(TempStr)
                 If lblM.Text <> "#" And lblE.Text <> "#" And lblV.Text <> "#" Then
-                    Exit Sub
+                    Exit For
                 End If
             End If
         Next
+        manegement.Dispose()
         Application.DoEvents()
         If SP1.IsOpen Then
             SP1.Close()
@@ -556,8 +557,8 @@ L0:
         Application.DoEvents()
         Thread.Sleep(300)
         S2A = SP1.ReadExisting
-        ' Contains matches these digits anywhere in the reply, not only at the start of the IMSI.
-        If S2A.Contains("60201") Then ''This is the Modem for MobiNil
+        ' The code must begin a line of the reply, so it is matched only at the start of the IMSI.
+        If ImsiStartsWith(S2A, "60201") Then ''This is the Modem for MobiNil
 
             lblM.Text = PortN
             lblmLogo.Visible = True
@@ -577,7 +578,7 @@ L0:
                     PM.Value = Val(kk)
                 End If
             End If
-        ElseIf S2A.Contains("60203") Then ''This is the Modem for Etislat
+        ElseIf ImsiStartsWith(S2A, "60203") Then ''This is the Modem for Etislat
             lblE.Text = PortN
             lbleLogo.Visible = True
             lblE.Visible = True
@@ -596,7 +597,7 @@ L0:
                     PE.Value = Val(kk)
                 End If
             End If
-        ElseIf S2A.Contains("60202") Then ''This is the Modem for Vodafone
+        ElseIf ImsiStartsWith(S2A, "60202") Then ''This is the Modem for Vodafone
             lblV.Text = PortN
             lblvLogo.Visible = True
             lblV.Visible = True

@@ -53,7 +53,7 @@ Module publicdic
 
     Public Function Encode7Bit(ByVal Content As String) As String
         Dim Chars() As Char = Content.ToCharArray
-        Dim Bits7Text As String
+        Dim Bits7Text As String = ""
         Dim Bit7 As String
         Dim i As Integer
 
@@ -85,7 +85,7 @@ Module publicdic
             BinaryCode = BinaryCode & ByteToBinary(Val("&H" & str7BitCodeInverted.Substring(i, 2)))
         Next
 
-        Dim TotalCharCount As Integer = CInt(BinaryCode.Length / 7)
+        Dim TotalCharCount As Integer = CInt(Math.Ceiling(BinaryCode.Length / 7))
         Dim Chars7Bit As String
         For i As Integer = 1 To TotalCharCount - 1
             Dim CharCode As Integer = BinaryToInt(BinaryCode.Substring(BinaryCode.Length - i * 7, 7))
@@ -166,7 +166,7 @@ Module publicdic
 
     Public Function StrToByteArray(ByVal str As String) As Byte()
         Dim Bytes(10000) As Byte
-        ReDim Bytes(((str.Length - 1) / 2))
+        ReDim Bytes(((str.Length - 1) \ 2))
         For i As Integer = 0 To str.Length - 1 Step 2
             Bytes(i / 2) = Byte.Parse(str.Substring(i, 2), Globalization.NumberStyles.HexNumber)
         Next
@@ -202,6 +202,14 @@ Module publicdic
         Next
         'Prepad the checksum with a zero if necessary.
         Return checksum.ToString("X2")
+    End Function
+
+    ' True when a line of the AT+CIMI answer begins with the network code, e.g. 60201.
+    Public Function ImsiStartsWith(ByVal Answer As String, ByVal Code As String) As Boolean
+        For Each L As String In Answer.Split(New Char() {Chr(13), Chr(10)}, StringSplitOptions.RemoveEmptyEntries)
+            If L.Trim().StartsWith(Code) Then Return True
+        Next
+        Return False
     End Function
 
 End Module
