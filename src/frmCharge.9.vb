@@ -272,22 +272,18 @@ Partial Public Class frmCharge
 
         ' 16 polls 500 ms apart, on top of the first 500 ms, give the operator about 8.5 seconds
         ' to answer.
-        Dim pending As String = ""
+        a = ""
         For balV = 0 To 15
             Threading.Thread.Sleep(500)
-            a = pending & SPV.ReadExisting()
-            pending = ""
+            a &= SPV.ReadExisting()
             If a.Contains("+CUSD: 0,") Then
                 pos = a.IndexOf("+CUSD: 0,")
-                If a.IndexOf(",", pos + 9) < 0 Then
-                    pending = a.Substring(pos)
-                    Continue For
-                End If
                 ' "+CUSD: 0," is 9 characters, so pos + 10 also skips the opening quote of the
                 ' payload. The next comma then ends the hex text.
-                a = a.Substring(pos + 10, a.Length - pos - 10).Trim.Trim("o").Trim(vbCrLf).Trim(vbCrLf).Trim
-                pos = a.IndexOf(",")
-                ret = a.Substring(0, pos).Trim.Trim(ControlChars.Quote).Trim(",").Trim(ControlChars.Quote)
+                Dim reply As String = a.Substring(pos + 10, a.Length - pos - 10).Trim.Trim("o").Trim(vbCrLf).Trim(vbCrLf).Trim
+                pos = reply.IndexOf(",")
+                If pos < 0 Then Continue For
+                ret = reply.Substring(0, pos).Trim.Trim(ControlChars.Quote).Trim(",").Trim(ControlChars.Quote)
 
                 Dim rr5 As Double
                 Dim bytess() As Byte = StrToByteArray(ret.Trim(ControlChars.Quote).Trim(",").Trim(ControlChars.Quote)) 'this valu must be hexdecimal characters
@@ -376,20 +372,16 @@ Partial Public Class frmCharge
         Dim pos, balE As Integer
 
         ' 41 polls 500 ms apart give this operator about 20 seconds to answer.
-        Dim pending As String = ""
+        serverret = ""
         For balE = 0 To 40
             Threading.Thread.Sleep(500)
-            serverret = pending & SPE.ReadExisting()
-            pending = ""
+            serverret &= SPE.ReadExisting()
             If serverret.Contains("+CUSD: 0,") Then
                 pos = serverret.IndexOf("+CUSD: 0,")
-                If serverret.IndexOf(",", pos + 9) < 0 Then
-                    pending = serverret.Substring(pos)
-                    Continue For
-                End If
-                serverret = serverret.Substring(pos + 10, serverret.Length - pos - 10).Trim.Trim("o").Trim(vbCrLf).Trim(vbCrLf).Trim
-                pos = serverret.IndexOf(",")
-                ret = serverret.Substring(0, pos).Trim.Trim(ControlChars.Quote).Trim(",").Trim(ControlChars.Quote)
+                Dim reply As String = serverret.Substring(pos + 10, serverret.Length - pos - 10).Trim.Trim("o").Trim(vbCrLf).Trim(vbCrLf).Trim
+                pos = reply.IndexOf(",")
+                If pos < 0 Then Continue For
+                ret = reply.Substring(0, pos).Trim.Trim(ControlChars.Quote).Trim(",").Trim(ControlChars.Quote)
 
                 ' This reply is matched as raw hex before the UCS-2 decode below, and is reported
                 ' with its own message.
