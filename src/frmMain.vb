@@ -103,10 +103,10 @@ Public Class frmMain
         GainMonyLem = objDataTabletemp.Rows(0).Item("f1")
         gainValue = objDataTabletemp.Rows(0).Item("f2")
 
-        ' Sorted ascending, so the last row is the highest shift number. An empty table makes the
-        ' index -1.
+        ' Sorted ascending, so the last row is the highest shift number. An empty table leaves
+        ' CurrSheeft as it is.
         objDataTabletemp = objData.QueryDatabase("SELECT temm FROM  todayMM order by temm")
-        CurrSheeft = objDataTabletemp.Rows(objDataTabletemp.Rows.Count - 1).Item("temm")
+        If objDataTabletemp.Rows.Count > 0 Then CurrSheeft = objDataTabletemp.Rows(objDataTabletemp.Rows.Count - 1).Item("temm")
         Me.lblSheft.Text = CurrSheeft
 
         objDataTabletemp = objData.QueryDatabase("SELECT * FROM  todaysarch ")

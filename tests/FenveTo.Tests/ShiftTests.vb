@@ -16,6 +16,13 @@ Public Class ShiftTests
         Check(Query("SELECT * FROM todayMM WHERE temm = 2 AND edate = #" & Date.Today & "#").Rows.Count = 1, "the next todayMM row of today")
     End Sub
 
+    Public Sub EmptyShiftTableStarts()
+        Exec("DELETE FROM todayMM")
+        SetCarrierPasswords()
+        LogIn()
+        Check(Forms.frmMain.Visible AndAlso Forms.frmMain.lblSheft.Text = CStr(CurrSheeft), "the menu opens with no shift row")
+    End Sub
+
     Public Sub RefusedCloseKeepsShift()
         LogIn()
         Dialogs.Replies.Enqueue(DialogResult.No)
