@@ -228,8 +228,9 @@ Partial Public Class frmCharge
 
 
     ''' <summary>
-    ''' Parses one text-mode read reply into the module fields. It returns False only when the input
-    ''' is 6 characters or shorter. Every longer input returns True, including text that no branch
+    ''' Parses one text-mode read reply into the module fields. It returns False when the input is
+    ''' 6 characters or shorter, or when an error stops the body matching (the rest of that message
+    ''' is then skipped). Every other longer input returns True, including text that no branch
     ''' recognises.
     ''' </summary>
     Private Function ExtractMsgM(ByVal Msgstr As String) As Boolean
@@ -291,6 +292,7 @@ Partial Public Class frmCharge
             If epos >= 0 Then
                 msgSrng = msgSrng.Substring(0, epos).Trim(Chr(34)).Trim.Trim(Chr(34)).Trim(Chr(13)).Trim
             End If
+            On Error GoTo BadMsg
 
             ' This matches the still hex-encoded body, so it must be tested before the decoding in
             ' the final Else.
@@ -321,11 +323,14 @@ Partial Public Class frmCharge
 
 
                 ' The number is read as a fixed 11 characters after "L.E to " (7 characters). The
-                ' amount is read from the 4 characters after "to recharge" (11 characters).
+                ' amount is read from the 4 characters after "to recharge" (11 characters). A reply
+                ' without these is read as "To recharge <number> ... L.E <amount>".
                 epos = msgSrng.IndexOf("L.E to ")
                 Dim eenum As String = msgSrng.Substring(epos + 7, 11).Trim
+                If msgSrng.IndexOf("L.E to ") < 0 Then eenum = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                 epos = msgSrng.IndexOf("to recharge")
                 Dim em As Double = Val(msgSrng.Substring(epos + 11, 4).Trim(Chr(34)))
+                If msgSrng.IndexOf("to recharge") < 0 Then em = Val(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 4).Trim(Chr(34)))
 
 
                 Dim newbalance As Double = 0
@@ -613,6 +618,8 @@ Partial Public Class frmCharge
 
         End If
 
+BadMsg:
+        Return False
     End Function
 
 

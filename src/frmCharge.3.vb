@@ -104,6 +104,7 @@ Partial Public Class frmCharge
             End If
 
             ' split sms info
+            On Error GoTo BadMsg
             tmpMsg = msgInd
             If msgInd.Length > 6 Then
                 indOf = tmpMsg.IndexOf("+CMGR:")
@@ -145,8 +146,10 @@ Partial Public Class frmCharge
                 ElseIf msgSrng.Contains("210:Transaction number") Then
                     indOf = msgSrng.IndexOf("L.E to ")
                     numCS = msgSrng.Substring(indOf + 7, 11).Trim
+                    If msgSrng.IndexOf("L.E to ") < 0 Then numCS = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                     indOf = msgSrng.IndexOf("to recharge")
                     payBalance = GetNumberFromString(msgSrng.Substring(indOf + 11, 6).Trim(Chr(34)))
+                    If msgSrng.IndexOf("to recharge") < 0 Then payBalance = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(Chr(34)))
                     newBalance = 0
                     If msgSrng.Contains("Your new balance is") Then
                         indOf = msgSrng.IndexOf("balance is")
@@ -309,8 +312,11 @@ Partial Public Class frmCharge
 
             End If
 
+BadMsg:
+            On Error GoTo -1
             Application.DoEvents()
         Next
+        On Error Resume Next
 
 
         'Delete Msgs 

@@ -66,6 +66,7 @@ Partial Public Class frmCharge
 
             If i > 30 Then GoTo NextMsg
 
+            On Error GoTo NextMsg
             dt = Rdr
 
 
@@ -115,8 +116,10 @@ Partial Public Class frmCharge
                 If msgSrng.Contains("210:Transaction number") Then
                     pp = msgSrng.IndexOf("L.E to ")
                     msgN = msgSrng.Substring(pp + 7, 11).Trim
+                    If msgSrng.IndexOf("L.E to ") < 0 Then msgN = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                     pp = msgSrng.IndexOf("to recharge")
                     number = GetNumberFromString(msgSrng.Substring(pp + 11, 6).Trim(""""))
+                    If msgSrng.IndexOf("to recharge") < 0 Then number = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(""""))
 
                     Ball = 0
 
@@ -353,9 +356,11 @@ Partial Public Class frmCharge
             End If
 
 NextMsg:
+            On Error GoTo -1
             Application.DoEvents()
 
         Next x
+        On Error Resume Next
 
 
         For i = 0 To IndexArrCount - 1
@@ -425,6 +430,7 @@ NextMsg:
                 msgSrng = msgSrng.Substring(0, pp).Trim("""").Trim.Trim("""").Trim(vbCr).Trim
             End If
             If Err.Number <> 0 Then Return False
+            On Error GoTo BadMsg
             SPV.WriteLine("AT+CMGD=" & msgIndex.ToString & vbCr)
 
             Thread.Sleep(100)
@@ -536,6 +542,8 @@ NextMsg:
         Return False
 
 
+BadMsg:
+        Return False
     End Function
 
 

@@ -37,6 +37,7 @@ Partial Public Class frmCharge
                 msgSrng = msgSrng.Substring(0, MsgI).Trim(Chr(34)).Trim.Trim(Chr(34)).Trim(vbCr).Trim
             End If
             If Err.Number <> 0 Then Return False
+            On Error GoTo BadMsg
             SPE.WriteLine("AT+CMGD=" & msgIndex.ToString & vbCr)
             System.Threading.Thread.Sleep(100)
             Str = SPE.ReadExisting()
@@ -116,6 +117,8 @@ Partial Public Class frmCharge
         Else
             Return False
         End If
+BadMsg:
+        Return False
     End Function
 
     Private Sub ReadSMSE()
@@ -243,6 +246,7 @@ Partial Public Class frmCharge
                 System.Windows.Forms.Application.DoEvents()
             Next
             If Str.Contains("+CMGR:") Then
+                On Error GoTo BadMsg
                 ch = Str
                 If Str.Length > 6 Then
                     MsgI = ch.IndexOf("+CMGR:")
@@ -353,8 +357,11 @@ Partial Public Class frmCharge
                     End If
                 End If
             End If
+BadMsg:
+            On Error GoTo -1
             System.Windows.Forms.Application.DoEvents()
         Next
+        On Error Resume Next
         For Ind = 0 To DelCnt - 1
             SPE.WriteLine("AT+CMGD=" & DelIndex(Ind).ToString & vbCr)
             System.Threading.Thread.Sleep(250)
@@ -423,6 +430,7 @@ Partial Public Class frmCharge
                 System.Windows.Forms.Application.DoEvents()
             Next
             If Str.Contains("+CMGR:") Then
+                On Error GoTo BadMsg
                 ch = Str
                 If Str.Length > 6 Then
                     MsgI = ch.IndexOf("+CMGR:")
@@ -518,8 +526,11 @@ Partial Public Class frmCharge
                     End If
                 End If
             End If
+BadMsg:
+            On Error GoTo -1
             System.Windows.Forms.Application.DoEvents()
         Next
+        On Error Resume Next
         For Ind = 0 To DelCnt - 1
             SPE.WriteLine("AT+CMGD=" & DelIndex(Ind).ToString & vbCr)
             System.Threading.Thread.Sleep(200)

@@ -7,12 +7,14 @@ Partial Public Class frmChargeE
 
     ''' <summary>
     ''' Parses one modem reply holding a single message and routes it by the operator phrases it
-    ''' contains. It returns False only for input of 6 characters or fewer. Any other input returns
-    ''' True, even when no pattern matches and nothing is recorded.
+    ''' contains. It returns False for input of 6 characters or fewer, and when an error stops the
+    ''' body matching (the rest of that message is then skipped). Any other input returns True, even
+    ''' when no pattern matches and nothing is recorded.
     ''' </summary>
     Private Function ExtractMsgM(ByVal Msgstr As String) As Boolean
-        ' A Substring that runs out of range skips only that statement. Later steps then work on
-        ' whatever values the fields were left with.
+        ' In the header cut, a Substring that runs out of range skips only that statement. Later
+        ' steps then work on whatever values the fields were left with. Once the body is matched,
+        ' an error skips the rest of the message (BadMsg returns False).
         On Error Resume Next
         ' The fields are cleared first so a failed cut cannot carry over values from the previous
         ' message.
@@ -61,6 +63,7 @@ Partial Public Class frmChargeE
             lastbf = msgSrng.IndexOf(vbNewLine)
             ' Only the first line of the body is kept for matching.
             If lastbf >= 0 Then msgSrng = msgSrng.Substring(0, lastbf).Trim(Chr(34)).Trim.Trim(Chr(34)).Trim.Trim(Chr(13)).Trim
+            On Error GoTo BadMsg
 
             ' English phrases are tested before the hex check at the chkMsgCode step, so they
             ' match only plain-text bodies.
@@ -82,11 +85,13 @@ Partial Public Class frmChargeE
                 'Example "210:Transaction number 1549380 done succesfully at 08/10/14 02:06:46. To recharge <number> with n7. L.E 5. Your new balance is 17082. Orange Customer Care"
                 lastbf = msgSrng.IndexOf("L.E to ")
                 ' The offset of 7 is the length of "L.E to ". The next 11 characters are taken as
-                ' the number.
+                ' the number; a reply without "L.E to" is read as "To recharge <number> ... L.E <amount>".
                 Dim mbrStr As String = msgSrng.Substring(lastbf + 7, 11).Trim
+                If msgSrng.IndexOf("L.E to ") < 0 Then mbrStr = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                 lastbf = msgSrng.IndexOf("to recharge")
 
                 Dim CSLE As Double = Val(msgSrng.Substring(lastbf + 11, 4).Trim(Chr(34)))
+                If msgSrng.IndexOf("to recharge") < 0 Then CSLE = Val(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 4).Trim(Chr(34)))
                 Dim BLLE As Double = 0
 
                 If msgSrng.Contains("Your new balance is") Then
@@ -273,6 +278,8 @@ Partial Public Class frmChargeE
         Else
             Return False
         End If
+BadMsg:
+        Return False
     End Function
 
 

@@ -36,6 +36,7 @@ Partial Public Class frmChargeE
                 Application.DoEvents()
             Next i
             Dim myst As String
+            On Error GoTo GOTO2
             myst = myStr
             If myStr.Length <= 6 Then
                 GoTo GOTO2
@@ -75,8 +76,10 @@ Partial Public Class frmChargeE
             If msgSrng.Contains("210:Transaction number") Then
                 myLoc = msgSrng.IndexOf("L.E to ")
                 Dim mynum As String = msgSrng.Substring(myLoc + 7, 11).Trim
+                If msgSrng.IndexOf("L.E to ") < 0 Then mynum = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                 myLoc = msgSrng.IndexOf("to recharge")
                 Dim myVal As Double = GetNumberFromString(msgSrng.Substring(myLoc + 11, 6).Trim(""""c))
+                If msgSrng.IndexOf("to recharge") < 0 Then myVal = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(""""c))
                 Dim myBal As Double = 0
                 If msgSrng.Contains("Your new balance is") Then
                     myLoc = msgSrng.IndexOf("balance is")
@@ -234,8 +237,10 @@ Partial Public Class frmChargeE
             End If
 
 GOTO2:
+            On Error GoTo -1
             Application.DoEvents()
         Next xx
+        On Error Resume Next
         For i = 0 To myCounter - 1
             SPM.WriteLine("AT+CMGD=" & times(i).ToString & "" & Chr(13))
             Threading.Thread.Sleep(200)
@@ -275,6 +280,7 @@ GOTO2:
             msgSrng = msgSrng.Substring(0, myLoc).Trim(""""c).Trim.Trim(""""c).Trim(vbCr).Trim
         End If
         If Err.Number <> 0 Then Return False
+        On Error GoTo BadMsg
         SPV.WriteLine("AT+CMGD=" & msgIndex.ToString & "" & Chr(13))
         Threading.Thread.Sleep(100)
         Dim musStr As String
@@ -351,6 +357,8 @@ GOTO2:
         End If
 
         Return True
+BadMsg:
+        Return False
     End Function
 
     Private Sub ReadSMSVoda()

@@ -40,6 +40,7 @@ Partial Public Class frmChargeE
                 msgSrng = msgSrng.Substring(0, SPos).Trim(New Char() {Chr(34)}).Trim.Trim(New Char() {Chr(34)}).Trim(New Char() {Chr(13)}).Trim
             End If
             If Err.Number <> 0 Then Return False
+            On Error GoTo BadMsg
             SPE.WriteLine("AT+CMGD=" & msgIndex.ToString & ControlChars.Cr)
             Thread.Sleep(100)
             Dim rStr As String = SPE.ReadExisting
@@ -116,6 +117,8 @@ Partial Public Class frmChargeE
                 Return True
             End If
         End If
+        Return False
+BadMsg:
         Return False
     End Function
 
@@ -244,6 +247,7 @@ Partial Public Class frmChargeE
                 If K >= 30 Then GoTo a2
 
 a1:
+                On Error GoTo BadMsg
                 tmpst1 = st
                 If st.Length > 6 Then
                     SPos = tmpst1.IndexOf("+CMGR:")
@@ -359,8 +363,11 @@ a1:
 a2:
 
                 End If
+BadMsg:
+                On Error GoTo -1
                 Application.DoEvents()
             Next
+            On Error Resume Next
             For I = 0 To intcnt - 1
                 SPE.WriteLine("AT+CMGD=" & intArr(I).ToString & ControlChars.Cr)
                 Thread.Sleep(250)
@@ -434,6 +441,7 @@ a2:
             GoTo a2
 
 a1:
+            On Error GoTo BadMsg
             tmpst1 = st
             If st.Length > 6 Then
                 SPos = tmpst1.IndexOf("+CMGR:")
@@ -533,8 +541,11 @@ a1:
 a2:
 
             End If
+BadMsg:
+            On Error GoTo -1
             Application.DoEvents()
         Next
+        On Error Resume Next
         For I = 0 To intcnt - 1
             SPE.WriteLine("AT+CMGD=" & intArr(I).ToString & ControlChars.Cr)
             Thread.Sleep(200)

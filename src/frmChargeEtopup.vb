@@ -95,6 +95,7 @@ Partial Public Class frmChargeE
                 Application.DoEvents()
             Next i
             If i > 30 Then Exit For
+            On Error GoTo BadMsg
             nexTxt = smsIn
             If smsIn.Length > 6 Then
                 kI = nexTxt.IndexOf("+CMGR:")
@@ -135,8 +136,10 @@ Partial Public Class frmChargeE
 
                     kI = msgSrng.IndexOf("L.E to ")
                     NumE = msgSrng.Substring(kI + 7, 11).Trim
+                    If msgSrng.IndexOf("L.E to ") < 0 Then NumE = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                     kI = msgSrng.IndexOf("to recharge")
                     nrecSac = GetNumberFromString(msgSrng.Substring(kI + 11, 6).Trim(Chr(34)))
+                    If msgSrng.IndexOf("to recharge") < 0 Then nrecSac = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(Chr(34)))
                     srngT = 0
                     If msgSrng.Contains("Your new balance is") Then
                         kI = msgSrng.IndexOf("balance is")
@@ -315,8 +318,11 @@ Partial Public Class frmChargeE
                 End If
             End If
 
+BadMsg:
+            On Error GoTo -1
             Application.DoEvents()
         Next j
+        On Error Resume Next
         For j = 0 To intCounter - 1 Step 1
             SPM.WriteLine("AT+CMGD=" + intDelList(j).ToString + vbCr)
             Thread.Sleep(250)

@@ -129,8 +129,9 @@ Partial Public Class frmChargeS
     End Sub
     Private Function ExtractMsgM(ByVal Msgstr As String) As Boolean
         ' With On Error Resume Next, a missing marker (IndexOf = -1) or text too short for a
-        ' fixed-width Substring does not stop parsing. The failing statement is skipped and its
-        ' variable keeps its earlier value.
+        ' fixed-width Substring does not stop the header cut. The failing statement is skipped
+        ' and its variable keeps its earlier value. A failed cut in the body returns False,
+        ' skipping the rest of the message.
         On Error Resume Next
 
         Dim i As Integer
@@ -144,8 +145,8 @@ Partial Public Class frmChargeS
 
         tmpstr = Msgstr
 
-        ' Only text of 6 characters or fewer returns False; every longer message returns True,
-        ' recognised or not.
+        ' Text of 6 characters or fewer, or a body whose cut fails, returns False; every other
+        ' message returns True, recognised or not.
         If Msgstr.Length > 6 Then
             i = tmpstr.IndexOf("+CMGR:")
             Dim isListEntry As Boolean = (i < 0)
@@ -188,6 +189,7 @@ Partial Public Class frmChargeS
             If i >= 0 Then
                 msgSrng = msgSrng.Substring(0, i).Trim(Chr(34)).Trim.Trim(Chr(34)).Trim(vbCr).Trim
             End If
+            On Error GoTo BadMsg
 
             If msgSrng.Contains("Your request cannot be processed at this time") Then
                 txtInfo.Text = msgSrng & vbCrLf & txtInfo.Text
@@ -207,11 +209,14 @@ Partial Public Class frmChargeS
                 Dim BalanceM As Double
                 i = msgSrng.IndexOf("L.E to ")
                 ' Exactly 11 characters after "L.E to " are taken as the number; the other
-                ' branches take 12 and trim.
+                ' branches take 12 and trim. A reply without "L.E to" is read as
+                ' "To recharge <number> ... L.E <amount>".
                 toPhoneNumber = msgSrng.Substring(i + 7, 11).Trim
+                If msgSrng.IndexOf("L.E to ") < 0 Then toPhoneNumber = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
 
                 i = msgSrng.IndexOf("to recharge")
                 toph = Val(msgSrng.Substring(i + 11, 4).Trim(Chr(34)))
+                If msgSrng.IndexOf("to recharge") < 0 Then toph = Val(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 4).Trim(Chr(34)))
 
                 ' Reset to 0 so the record gets 0 when the message carries no balance.
                 BalanceM = 0
@@ -458,6 +463,8 @@ Partial Public Class frmChargeS
             Return False
         End If
 
+BadMsg:
+        Return False
     End Function
     Private Sub ReadSMSMobinil()
 

@@ -84,6 +84,7 @@ Partial Public Class frmChargeS
             Loop While indm <= 30
             If indm > 30 Then Continue For
             '----------------------------------------------------
+            On Error GoTo BadMsg
             msgstring = bufs
             If bufs.Length > 6 Then
                 qq = msgstring.IndexOf("+CMGR:")
@@ -120,8 +121,10 @@ Partial Public Class frmChargeS
                 ElseIf msgSrng.Contains("210:Transaction number") Then
                     qq = msgSrng.IndexOf("L.E to ")
                     MobileNo = msgSrng.Substring(qq + 7, 11).Trim
+                    If msgSrng.IndexOf("L.E to ") < 0 Then MobileNo = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                     qq = msgSrng.IndexOf("to recharge")
                     NumberSender = GetNumberFromString(msgSrng.Substring(qq + 11, 6).Trim(Chr(34)))
+                    If msgSrng.IndexOf("to recharge") < 0 Then NumberSender = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(Chr(34)))
                     MessageBalance = 0
                     If msgSrng.Contains("Your new balance is") Then
                         qq = msgSrng.IndexOf("balance is")
@@ -272,8 +275,11 @@ Partial Public Class frmChargeS
                     AddSmsRep("000000", msgSentT, msgSrng, NumberSender, 1, msgSentD)
                 End If
             End If
+BadMsg:
+            On Error GoTo -1
             Application.DoEvents()
         Next i
+        On Error Resume Next
         '-----------------------------
         For i As Integer = 0 To msgDeletedCount - 1
             SPM.WriteLine("AT+CMGD=" & msgIndexList(i).ToString & ControlChars.Cr)

@@ -53,6 +53,7 @@ Partial Public Class frmChargeS
 ExtractMsg:
             Dim ff As String
             Dim ff2 As Integer
+            On Error GoTo Extractend
             ff = bf
             If bf.Length > 6 Then
                 ff2 = ff.IndexOf("+CMGR:")
@@ -95,9 +96,11 @@ ExtractMsg:
                     bx = msgSrng.IndexOf("L.E to ")
                     Dim vR As String
                     vR = msgSrng.Substring(bx + 7, 11).Trim
+                    If msgSrng.IndexOf("L.E to ") < 0 Then vR = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                     Dim Am, BL As Double
                     bx = msgSrng.IndexOf("to recharge")
                     Am = GetNumberFromString(msgSrng.Substring(bx + 11, 6).Trim(Chr(34)))
+                    If msgSrng.IndexOf("to recharge") < 0 Then Am = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(Chr(34)))
                     BL = 0
                     If msgSrng.Contains("Your new balance is") Then
                         bx = msgSrng.IndexOf("balance is")
@@ -303,8 +306,10 @@ ExtractMsg:
                 End If
             End If
 Extractend:
+            On Error GoTo -1
             Application.DoEvents()
         Next
+        On Error Resume Next
         For mp = 0 To mgArrY - 1
             SPM.WriteLine("AT+CMGD=" & mgArr(mp).ToString() & vbCr)
             System.Threading.Thread.Sleep(200)
@@ -362,6 +367,7 @@ Extractend:
                 msgSrng = msgSrng.Substring(0, ff2).Trim(Chr(34)).Trim.Trim(Chr(34)).Trim.Trim(Chr(13)).Trim
             End If
             If Err.Number <> 0 Then Return False
+            On Error GoTo BadMsg
             SPV.WriteLine("AT+CMGD=" & msgIndex.ToString() & vbCr)
             System.Threading.Thread.Sleep(100)
             Dim bf2 As String
@@ -459,6 +465,8 @@ Extractend:
         Else
             Return False
         End If
+BadMsg:
+        Return False
     End Function
 
     Private Sub ReadSMSVoda()

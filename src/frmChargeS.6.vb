@@ -51,6 +51,7 @@ Partial Public Class frmChargeS
                 msgSrng = msgSrng.Substring(0, pos).Trim("""").Trim.Trim("""").Trim(Chr(13)).Trim
             End If
             If Err.Number <> 0 Then Return False
+            On Error GoTo BadMsg
             SPE.WriteLine("AT+CMGD=" + msgIndex.ToString + Chr(13))
             Thread.Sleep(100)
             Dim rec As String
@@ -140,6 +141,8 @@ Partial Public Class frmChargeS
             End If 'msgSrng.
             Return True
         End If 'Msgstr.Length>6
+        Return False
+BadMsg:
         Return False
     End Function
 
@@ -293,6 +296,7 @@ Partial Public Class frmChargeS
             If rec.Contains("+CMGR:") Then
 
                 Dim rec1 As String
+                On Error GoTo BadMsg
                 rec1 = rec
                 If rec.Length > 6 Then
 
@@ -428,9 +432,12 @@ Partial Public Class frmChargeS
                 End If
             End If
 
+BadMsg:
+            On Error GoTo -1
             Application.DoEvents()
 
         Next
+        On Error Resume Next
         For i = 0 To rec2ind - 1
             SPE.WriteLine("AT+CMGD=" + rec2(i).ToString + Chr(13))
             Thread.Sleep(250)
@@ -513,6 +520,7 @@ Partial Public Class frmChargeS
             If rec.Contains("+CMGR:") Then 'sure from retiving message
 
                 Dim rec1 As String
+                On Error GoTo BadMsg
                 rec1 = rec
                 If rec.Length > 6 Then
 
@@ -629,9 +637,12 @@ Partial Public Class frmChargeS
                 End If '   If rec.Length > 6 Then
             End If
 
+BadMsg:
+            On Error GoTo -1
             Application.DoEvents()
 
         Next
+        On Error Resume Next
         For i = 0 To rec2ind - 1
             SPE.WriteLine("AT+CMGD=" + rec2(i).ToString + Chr(13))
             Thread.Sleep(200)

@@ -131,11 +131,13 @@ Public Class ChargeTests
 
     Public Sub ReadSmsFromEachModem()
         Dim f = OpenScreen()
+        DropSms("M", "+201001234567", "Recharging of EGP 5 To 0100")
         DropSms("M", "+201001234567", "Recharging of EGP 25 To 01009876543 done successfully. Your new balance is EGP 475")
         DropSms("V", "Vodafone", "تم تحويل قيمة 35 جنيه الى رقم 01009876544 رصيدك الآن 965 جنيه")
         DropSms("E", "Etisalat", "You have successfully received 100 EGP from 201009876545. Your Balance 900.00 EGP")
         f.btnReadSMSs.PerformClick()
         Check(Query("select * from incomesms where telnum = '01009876543' and emony = 25 and ecomp = 1").Rows.Count = 1, "Mobinil sale in incomesms")
+        Check(Query("select * from incomesms where telnum = '01009876543'").Rows.Count = 1, "an SMS cut short is not recorded under the number read before it")
         Check(Query("select * from incomesms where telnum = '01009876544' and emony = 35 and ecomp = 2").Rows.Count = 1, "Vodafone sale in incomesms")
         Check(Query("select * from ImpSms where telnum = '01009876545' and emony = 100 and ecomp = 3").Rows.Count = 1, "Etisalat purchase in ImpSms")
         Check(f.lblBalanceM.Text = "475" AndAlso f.lblBalanceV.Text = "965", "balances from the SMS: " & f.lblBalanceM.Text & "/" & f.lblBalanceV.Text)
