@@ -327,10 +327,10 @@ Partial Public Class frmCharge
                 ' without these is read as "To recharge <number> ... L.E <amount>".
                 epos = msgSrng.IndexOf("L.E to ")
                 Dim eenum As String = msgSrng.Substring(epos + 7, 11).Trim
-                If msgSrng.IndexOf("L.E to ") < 0 Then eenum = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
+                If epos < 0 Then eenum = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                 epos = msgSrng.IndexOf("to recharge")
                 Dim em As Double = Val(msgSrng.Substring(epos + 11, 4).Trim(Chr(34)))
-                If msgSrng.IndexOf("to recharge") < 0 Then em = Val(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 4).Trim(Chr(34)))
+                If epos < 0 Then em = Val(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 4).Trim(Chr(34)))
 
 
                 Dim newbalance As Double = 0

@@ -146,10 +146,10 @@ Partial Public Class frmCharge
                 ElseIf msgSrng.Contains("210:Transaction number") Then
                     indOf = msgSrng.IndexOf("L.E to ")
                     numCS = msgSrng.Substring(indOf + 7, 11).Trim
-                    If msgSrng.IndexOf("L.E to ") < 0 Then numCS = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
+                    If indOf < 0 Then numCS = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                     indOf = msgSrng.IndexOf("to recharge")
                     payBalance = GetNumberFromString(msgSrng.Substring(indOf + 11, 6).Trim(Chr(34)))
-                    If msgSrng.IndexOf("to recharge") < 0 Then payBalance = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(Chr(34)))
+                    If indOf < 0 Then payBalance = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(Chr(34)))
                     newBalance = 0
                     If msgSrng.Contains("Your new balance is") Then
                         indOf = msgSrng.IndexOf("balance is")

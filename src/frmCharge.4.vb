@@ -116,10 +116,10 @@ Partial Public Class frmCharge
                 If msgSrng.Contains("210:Transaction number") Then
                     pp = msgSrng.IndexOf("L.E to ")
                     msgN = msgSrng.Substring(pp + 7, 11).Trim
-                    If msgSrng.IndexOf("L.E to ") < 0 Then msgN = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
+                    If pp < 0 Then msgN = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                     pp = msgSrng.IndexOf("to recharge")
                     number = GetNumberFromString(msgSrng.Substring(pp + 11, 6).Trim(""""))
-                    If msgSrng.IndexOf("to recharge") < 0 Then number = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(""""))
+                    If pp < 0 Then number = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(""""))
 
                     Ball = 0
 

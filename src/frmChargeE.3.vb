@@ -87,11 +87,11 @@ Partial Public Class frmChargeE
                 ' The offset of 7 is the length of "L.E to ". The next 11 characters are taken as
                 ' the number; a reply without "L.E to" is read as "To recharge <number> ... L.E <amount>".
                 Dim mbrStr As String = msgSrng.Substring(lastbf + 7, 11).Trim
-                If msgSrng.IndexOf("L.E to ") < 0 Then mbrStr = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
+                If lastbf < 0 Then mbrStr = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                 lastbf = msgSrng.IndexOf("to recharge")
 
                 Dim CSLE As Double = Val(msgSrng.Substring(lastbf + 11, 4).Trim(Chr(34)))
-                If msgSrng.IndexOf("to recharge") < 0 Then CSLE = Val(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 4).Trim(Chr(34)))
+                If lastbf < 0 Then CSLE = Val(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 4).Trim(Chr(34)))
                 Dim BLLE As Double = 0
 
                 If msgSrng.Contains("Your new balance is") Then

@@ -76,10 +76,10 @@ Partial Public Class frmChargeE
             If msgSrng.Contains("210:Transaction number") Then
                 myLoc = msgSrng.IndexOf("L.E to ")
                 Dim mynum As String = msgSrng.Substring(myLoc + 7, 11).Trim
-                If msgSrng.IndexOf("L.E to ") < 0 Then mynum = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
+                If myLoc < 0 Then mynum = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                 myLoc = msgSrng.IndexOf("to recharge")
                 Dim myVal As Double = GetNumberFromString(msgSrng.Substring(myLoc + 11, 6).Trim(""""c))
-                If msgSrng.IndexOf("to recharge") < 0 Then myVal = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(""""c))
+                If myLoc < 0 Then myVal = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(""""c))
                 Dim myBal As Double = 0
                 If msgSrng.Contains("Your new balance is") Then
                     myLoc = msgSrng.IndexOf("balance is")

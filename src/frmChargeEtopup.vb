@@ -136,10 +136,10 @@ Partial Public Class frmChargeE
 
                     kI = msgSrng.IndexOf("L.E to ")
                     NumE = msgSrng.Substring(kI + 7, 11).Trim
-                    If msgSrng.IndexOf("L.E to ") < 0 Then NumE = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
+                    If kI < 0 Then NumE = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                     kI = msgSrng.IndexOf("to recharge")
                     nrecSac = GetNumberFromString(msgSrng.Substring(kI + 11, 6).Trim(Chr(34)))
-                    If msgSrng.IndexOf("to recharge") < 0 Then nrecSac = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(Chr(34)))
+                    If kI < 0 Then nrecSac = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(Chr(34)))
                     srngT = 0
                     If msgSrng.Contains("Your new balance is") Then
                         kI = msgSrng.IndexOf("balance is")

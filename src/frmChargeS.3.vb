@@ -212,11 +212,11 @@ Partial Public Class frmChargeS
                 ' branches take 12 and trim. A reply without "L.E to" is read as
                 ' "To recharge <number> ... L.E <amount>".
                 toPhoneNumber = msgSrng.Substring(i + 7, 11).Trim
-                If msgSrng.IndexOf("L.E to ") < 0 Then toPhoneNumber = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
+                If i < 0 Then toPhoneNumber = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
 
                 i = msgSrng.IndexOf("to recharge")
                 toph = Val(msgSrng.Substring(i + 11, 4).Trim(Chr(34)))
-                If msgSrng.IndexOf("to recharge") < 0 Then toph = Val(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 4).Trim(Chr(34)))
+                If i < 0 Then toph = Val(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 4).Trim(Chr(34)))
 
                 ' Reset to 0 so the record gets 0 when the message carries no balance.
                 BalanceM = 0

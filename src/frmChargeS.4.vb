@@ -121,10 +121,10 @@ Partial Public Class frmChargeS
                 ElseIf msgSrng.Contains("210:Transaction number") Then
                     qq = msgSrng.IndexOf("L.E to ")
                     MobileNo = msgSrng.Substring(qq + 7, 11).Trim
-                    If msgSrng.IndexOf("L.E to ") < 0 Then MobileNo = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
+                    If qq < 0 Then MobileNo = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                     qq = msgSrng.IndexOf("to recharge")
                     NumberSender = GetNumberFromString(msgSrng.Substring(qq + 11, 6).Trim(Chr(34)))
-                    If msgSrng.IndexOf("to recharge") < 0 Then NumberSender = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(Chr(34)))
+                    If qq < 0 Then NumberSender = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(Chr(34)))
                     MessageBalance = 0
                     If msgSrng.Contains("Your new balance is") Then
                         qq = msgSrng.IndexOf("balance is")

@@ -96,11 +96,11 @@ ExtractMsg:
                     bx = msgSrng.IndexOf("L.E to ")
                     Dim vR As String
                     vR = msgSrng.Substring(bx + 7, 11).Trim
-                    If msgSrng.IndexOf("L.E to ") < 0 Then vR = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
+                    If bx < 0 Then vR = msgSrng.Substring(msgSrng.IndexOf("To recharge ") + 12, 11).Trim
                     Dim Am, BL As Double
                     bx = msgSrng.IndexOf("to recharge")
                     Am = GetNumberFromString(msgSrng.Substring(bx + 11, 6).Trim(Chr(34)))
-                    If msgSrng.IndexOf("to recharge") < 0 Then Am = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(Chr(34)))
+                    If bx < 0 Then Am = GetNumberFromString(msgSrng.Substring(msgSrng.IndexOf("L.E ") + 4, 6).Trim(Chr(34)))
                     BL = 0
                     If msgSrng.Contains("Your new balance is") Then
                         bx = msgSrng.IndexOf("balance is")
